@@ -1,0 +1,158 @@
+Partial Public Class CustomThemeCreator
+    Inherits System.Windows.Forms.Form
+
+    Private Sub ImportExistingThemeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImportExistingThemeToolStripMenuItem.Click
+        ofd4.InitialDirectory = Handle_Backslash(Application.StartupPath, 1) & "themes"
+        ofd4.FileName = Nothing
+        ofd4.Filter = "Theme Files|themeinfo.txt"
+        ' Cancelling clears the chosen path and leaves the sample controls untouched.
+        If ofd4.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel Then ofd4.FileName = Nothing : Exit Sub
+        ' The filter alone does not stop a typed file name, so the name is checked again here
+        ' without regard to case.
+        If (ofd4.SafeFileName.ToLower <> "themeinfo.txt") Then
+            MsgBox(language.langconst87, MsgBoxStyle.Critical, language.langConst02)
+            ofd4.FileName = Nothing : Exit Sub
+        End If
+        Dim dir As String = GetDirFromPath(ofd4.FileName)
+        Dim parent As String = Handle_Backslash(GetDirFromPath(ofd4.FileName), 0)
+        ' Each pass drops everything up to and including the first backslash, so only the last
+        ' folder name remains. For example, C:\app\themes\Dark becomes Dark, which names the menu
+        ' icon further down.
+        Do
+            parent = Strings.Right(parent, Len(parent) - InStr(parent, "\"))
+        Loop Until InStr(parent, "\") < 1
+        Dim x As New System.IO.StreamReader(ofd4.FileName)
+        While x.Peek <> -1
+            Dim line As String = x.ReadLine() & vbCrLf
+            Dim t As Integer = InStr(line, "=")
+            ' A line is skipped if it has no '=' or starts with '=', so blank lines and lines with
+            ' an empty key are ignored.
+            If t > 1 Then
+                line = Remove_CrLf(line)
+                ' The whole line is lowercased, image file names included. Only the text between
+                ' the first and second '=' is used as the value.
+                Dim split As Array = line.ToLower.Split("=")
+                Dim asplit As String = Nothing
+                ' Unknown keys are ignored. If a key repeats, the later line wins because each
+                ' case simply overwrites the property.
+                Select Case split(0)
+                    Case "btnchkborder"
+                        TestMenuAppearance.ButtonAppearance.SelectedAppearance.Border = Check_Trans2(split(1))
+                    Case "btnchkbackground"
+                        TestMenuAppearance.ButtonAppearance.CheckedAppearance.Background = Check_Trans2(split(1))
+                    Case "btnchkprsbackground"
+                        TestMenuAppearance.ButtonAppearance.CheckedAppearance.PressedBackground = Check_Trans2(split(1))
+                    Case "btnchkselbackground"
+                        TestMenuAppearance.ButtonAppearance.CheckedAppearance.SelectedBackground = Check_Trans2(split(1))
+                    Case "chkgradbegin"
+                        TestMenuAppearance.ImageMarginAppearance.Normal.GradientBegin = Check_Trans2(split(1))
+                    Case "chkgradend"
+                        TestMenuAppearance.ImageMarginAppearance.Normal.GradientEnd = Check_Trans2(split(1))
+                    Case "chkgradmid"
+                        TestMenuAppearance.ImageMarginAppearance.Normal.GradientMiddle = Check_Trans2(split(1))
+                    Case "mnubackground"
+                        TestMenu.BackColor = Check_Trans2(split(1))
+                    Case "mnuforeground"
+                        TestMenu.ForeColor = Check_Trans2(split(1))
+                        ' The foreground colour is also passed to each top-level menu item as well
+                        ' as the menu itself.
+                        For Each i As Object In TestMenu.Items
+                            search(i, Check_Trans2(split(1)))
+                        Next
+                    Case "mnuitemborder"
+                        TestMenuAppearance.MenuItemAppearance.Border = Check_Trans2(split(1))
+                    Case "mnuitemselborder"
+                        TestMenuAppearance.MenuStripAppearance.Border = Check_Trans2(split(1))
+                    Case "mnuitemprsgradbegin"
+                        TestMenuAppearance.MenuItemAppearance.PressedGradientBegin = Check_Trans2(split(1))
+                    Case "mnuitemprsgradend"
+                        TestMenuAppearance.MenuItemAppearance.PressedGradientEnd = Check_Trans2(split(1))
+                    Case "mnuitemselgradbegin"
+                        TestMenuAppearance.MenuItemAppearance.SelectedGradientBegin = Check_Trans2(split(1))
+                    Case "mnuitemselgradend"
+                        TestMenuAppearance.MenuItemAppearance.SelectedGradientEnd = Check_Trans2(split(1))
+                    Case "drdownbackground"
+                        TestMenuAppearance.ToolStripAppearance.DropDownBackground = Check_Trans2(split(1))
+                    Case "drdownseperator"
+                        TestMenuAppearance.SeparatorAppearance.Dark = Check_Trans2(split(1))
+                    Case "drdownhighlight"
+                        TestMenuAppearance.MenuItemAppearance.Selected = Check_Trans2(split(1))
+                    Case "tabselbackground"
+                        MyTabControl1.HeaderSelectedBackColor = Check_Trans2(split(1))
+                    Case "tabunselbackground"
+                        MyTabControl1.HeaderBackColor = Check_Trans2(split(1))
+                    Case "tabselforeground"
+                        MyTabControl1.HeaderSelectedForeColor = Check_Trans2(split(1))
+                    Case "tabunselforeground"
+                        MyTabControl1.HeaderForeColor = Check_Trans2(split(1))
+                    Case "lvbackground"
+                        MyListView1.BackColor = Check_Trans2(split(1))
+                        MyListView2.BackColor = Check_Trans2(split(1))
+                    Case "lvforeground"
+                        MyListView1.ForeColor = Check_Trans2(split(1))
+                        MyListView2.ForeColor = Check_Trans2(split(1))
+                    Case "lvgridlines"
+                        MyListView1.GridLineColor = Check_Trans2(split(1))
+                        MyListView2.GridLineColor = Check_Trans2(split(1))
+                    Case "lvhighlight"
+                        MyListView1.ItemHighlightColor = Check_Trans2(split(1))
+                        MyListView2.ItemHighlightColor = Check_Trans2(split(1))
+                    Case "frmbackground"
+                        BackColor = Check_Trans2(split(1))
+                    Case "frmimage"
+                        ' "false" means the theme has no image. The image already shown is then
+                        ' left in place rather than cleared.
+                        If Not split(1) = "false" Then
+                            ' Image.FromFile throws if the file is missing or not an image, and it
+                            ' keeps the file locked while the image is in use.
+                            BackgroundImage = Image.FromFile(Handle_Backslash(dir, 1) & split(1))
+                            ofd1.FileName = Handle_Backslash(dir, 1) & split(1)
+                        End If
+                    Case "ssbackground"
+                        StatusStrip1.BackColor = Check_Trans2(split(1))
+                    Case "ssforeground"
+                        StatusStrip1.ForeColor = Check_Trans2(split(1))
+                    Case "sslocation"
+                        If Not split(1) = "false" Then
+                            ToolStripStatusLabel1.Image = Image.FromFile(Handle_Backslash(dir, 1) & split(1))
+                            ofd2.FileName = Handle_Backslash(dir, 1) & split(1)
+                        End If
+                    Case "sstotalgames"
+                        If Not split(1) = "false" Then
+                            ToolStripStatusLabel2.Image = Image.FromFile(Handle_Backslash(dir, 1) & split(1))
+                            ofd3.FileName = Handle_Backslash(dir, 1) & split(1)
+                        End If
+                End Select
+            End If
+        End While
+        x.Close()
+        Dim vformat3 As String = ".png"
+        Dim vformat2 As String = ".jpg"
+        Dim vformat1 As String = ".jpeg"
+        Dim vformat0 As String = ".gif"
+        ' The icon is named after the theme folder. For example, a folder Dark gives Dark_mnu plus
+        ' an extension.
+        Dim iconpath As String = dir & parent & "_mnu"
+        ' Extensions are tried in the order png, jpg, jpeg, gif, and the first one that exists is
+        ' used.
+        If System.IO.File.Exists(iconpath & vformat3) Then
+            ThemeIconToolStripMenuItem1.Image = Image.FromFile(iconpath & vformat3)
+            ofd5.FileName = iconpath & vformat3
+        ElseIf System.IO.File.Exists(iconpath & vformat2) Then
+            ThemeIconToolStripMenuItem1.Image = Image.FromFile(iconpath & vformat2)
+            ofd5.FileName = iconpath & vformat2
+        ElseIf System.IO.File.Exists(iconpath & vformat1) Then
+            ThemeIconToolStripMenuItem1.Image = Image.FromFile(iconpath & vformat1)
+            ofd5.FileName = iconpath & vformat1
+        ElseIf System.IO.File.Exists(iconpath & vformat0) Then
+            ThemeIconToolStripMenuItem1.Image = Image.FromFile(iconpath & vformat0)
+            ofd5.FileName = iconpath & vformat0
+        Else
+            ' Without an icon the stored path is cleared, but the menu item keeps whatever image
+            ' it already showed.
+            ofd5.FileName = Nothing
+        End If
+
+    End Sub
+
+End Class

@@ -1,0 +1,4 @@
+Partial Class CustomThemeCreator
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,193 @@
+Partial Public Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Sizes and locations are kept as display strings and copied as they are to the status bar.
+    ''' </summary>
+    Public List_A_Size As String
+    Public List_B_Size As String
+    Public List_A_Used As String
+    Public List_B_Used, List_A_Free, List_B_Free As String
+
+    Friend WithEvents SelectAllTitlesNotInListBToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SelectAllTitlesNotInListBToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SelectAllTitlesNotInListAToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SelectAllTitlesNotInListBToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SelectAllTitlesNotInListAToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SelectAllTitlesNotInListBToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripStatusLabel13 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripStatusLabel15 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripStatusLabel17 As System.Windows.Forms.ToolStripStatusLabel
+
+    Private Sub lv6_MouseClick(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+
+        If e.Button = Windows.Forms.MouseButtons.Right Then
+            ' Column 4 holds the entry type, and that picks which context menu opens. Any other
+            ' value opens no menu.
+            If lv6.SelectedItems(0).SubItems(4).Text = ".iso" Then
+                SelectAllTitlesNotInListAToolStripMenuItem.Visible = True
+                SelectAllTitlesNotInListBToolStripMenuItem2.Visible = False
+                cmsiso.Show(MousePosition)
+
+            ElseIf lv6.SelectedItems(0).SubItems(4).Text = ".wbfs" Then
+                SelectAllTitlesNotInListBToolStripMenuItem.Visible = True
+                SelectAllTitlesNotInListBToolStripMenuItem1.Visible = False
+                cmswbfs.Show(MousePosition)
+
+            ElseIf lv6.SelectedItems(0).SubItems(4).Text = "WBFS" Then
+                SelectAllTitlesNotInListAToolStripMenuItem1.Visible = True
+                SelectAllTitlesNotInListBToolStripMenuItem3.Visible = False
+                cmswbfsdrive.Show(MousePosition)
+
+            End If
+        End If
+
+    End Sub
+
+    Private Sub lv6_MouseDoubleClick(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+
+        Dim Game_Code As String = lv6.SelectedItems(0).SubItems(0).Text
+        Label2.Text = Game_Code + " " + lv6.SelectedItems(0).SubItems(1).Text
+        ' The game code from column 0 is the key used to look up the title's details.
+        XML_Parse(Game_Code)
+        MyTabControl1.SelectedIndex = 3
+    End Sub
+
+    Private Sub lv6_MouseLeave(sender As Object, e As System.EventArgs)
+        ' The cover stays visible while tab 3 shows the details for the double-clicked title.
+        If MyTabControl1.SelectedIndex <> 3 Then
+            PictureBox1.Image = Nothing
+        End If
+    End Sub
+
+    Private Sub lv6_MouseMove(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+        Populate_Picturebox(lv6)
+    End Sub
+
+    ''' <summary>
+    ''' Every "select all not in list" entry runs the same routine, whichever menu it sits in.
+    ''' </summary>
+    Private Sub SelectAllTitlesNotInListBToolStripMenuItem_Click(sender As Object, e As System.EventArgs)
+        Select_All_List()
+    End Sub
+
+    Private Sub SelectAllTitlesNotInListBToolStripMenuItem1_Click(sender As Object, e As System.EventArgs)
+        Select_All_List()
+    End Sub
+
+    Private Sub SelectAllTitlesNotInListAToolStripMenuItem1_Click(sender As Object, e As System.EventArgs)
+        Select_All_List()
+    End Sub
+
+    Private Sub SelectAllTitlesNotInListBToolStripMenuItem3_Click(sender As Object, e As System.EventArgs)
+        Select_All_List()
+    End Sub
+
+    Private Sub SelectAllTitlesNotInListAToolStripMenuItem_Click(sender As Object, e As System.EventArgs)
+        Select_All_List()
+    End Sub
+
+    Private Sub SelectAllTitlesNotInListBToolStripMenuItem2_Click(sender As Object, e As System.EventArgs)
+        Select_All_List()
+    End Sub
+
+    Private Sub TransferToAnotherWBFSPartitionToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+        Populate_WBFS_Drives(0)
+
+        select_drive.Text = language.langConst36
+        ' An empty drive list means there is no other partition to copy to, so the dialog is not
+        ' shown.
+        If select_drive.lv1.Items.Count <= 0 Then MsgBox(language.langConst07, MsgBoxStyle.Critical, language.langConst02) : Exit Sub
+        If select_drive.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel Then Exit Sub
+        ' Switching to tab 0 here makes lv1 the source list in the branch below.
+        MyTabControl1.SelectedIndex = 0
+        Dim Output_Options As String = Nothing
+        Dim lv As Object
+        If MyTabControl1.SelectedIndex = 0 Then
+            lv = lv1
+        ElseIf Me.MyTabControl1.SelectedIndex = 1 Then
+            lv = lv6
+        End If
+
+        ' Both paths go through Handle_Backslash with the same mode, so a trailing-backslash
+        ' difference alone does not make the partitions look different. A match means the source
+        ' is the target partition, so nothing is queued.
+        If Handle_Backslash(lv.selecteditems(0).subitems(6).text, 0) = Handle_Backslash(wbfsDrive, 0) Then
+            MsgBox(language.langConst11, MsgBoxStyle.Critical, language.langConst02)
+            Exit Sub
+        End If
+        For Each item As ListViewItem In lv.SelectedItems
+            ' Plain assignment resets the string, so each job starts from the current copy
+            ' options. The finished shape is: options "source" wbfs_copy code "target".
+            Output_Options = Get_Copy_Options() & " "
+            ' The source path comes from the first selected row and is used for every queued item.
+            Output_Options += """"c & Handle_Backslash(lv.selecteditems(0).subitems(6).text, 0) & """"c
+            Output_Options += (" wbfs_copy " + item.SubItems(0).Text & " " & """" & Handle_Backslash(wbfsDrive, 0) & """"c)
+            ' Queue row columns are code, title, status, job type and then the full command string
+            ' at index 4.
+            lv2.Items.Add(New ListViewItem(New String() {item.SubItems(0).Text, item.SubItems(1).Text, "Queued", "WBFS To WBFS Transfer", Output_Options}))
+        Next
+    End Sub
+
+    Private Sub DonateToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+        MsgBox("If you would like to donate, you can send a gift via paypal to donate@mail.example. Thank you for your support", MsgBoxStyle.Information, "How To Donate")
+    End Sub
+
+    Private Sub ShowAllCoversAvailableToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+        ' Toggles the cover window, which is owned by this form while shown.
+        If Covers_Display.Visible = True Then
+            Covers_Display.Hide()
+        Else
+            Covers_Display.Show(Me)
+
+        End If
+    End Sub
+
+    Private Delegate Sub UpdateTextBoxDelegate(ByVal Text As String)
+    Private Delegate Sub UpdateTextBox2Delegate(ByVal Text As String)
+
+    Sub MeasureText()
+        Dim g As Graphics = Graphics.FromHwnd(Progress.Handle)
+        g.Clear(Me.BackColor)
+        Dim testlength As Integer = 0
+        ' Each caption gets 30 pixels of padding, and the header takes the largest result. For
+        ' example, a widest caption of 90 gives 120.
+        Dim maxlength As Integer = CInt(Int(txtSize(TabPage1.Text, g) + 30))
+        For x As Integer = 0 To MyTabControl1.TabCount - 1
+            testlength = CInt(txtSize(MyTabControl1.TabPages.Item(x).Text, g) + 30)
+            If testlength > maxlength Then maxlength = testlength
+        Next
+        MyTabControl1.HeaderHeight = maxlength
+        Me.Refresh()
+
+    End Sub
+    Private Sub Update_Statusbar()
+
+        ' The status bar only shows figures for the active tab's list when that list has items. An
+        ' empty list or any other tab clears all five labels.
+        If MyTabControl1.SelectedIndex = 0 And lv1.Items.Count > 0 Then
+            Me.ToolStripStatusLabel5.Text = List_A_Location
+            Me.ToolStripStatusLabel6.Text = CStr(lv1.Items.Count)
+            Me.ToolStripStatusLabel13.Text = List_A_Size
+            Me.ToolStripStatusLabel15.Text = List_A_Used
+            Me.ToolStripStatusLabel17.Text = List_A_Free
+
+
+        ElseIf MyTabControl1.SelectedIndex = 1 And lv6.Items.Count > 0 Then
+            Me.ToolStripStatusLabel5.Text = List_B_Location
+            Me.ToolStripStatusLabel6.Text = CStr(lv6.Items.Count)
+            Me.ToolStripStatusLabel13.Text = List_B_Size
+            Me.ToolStripStatusLabel15.Text = List_B_Used
+            Me.ToolStripStatusLabel17.Text = List_B_Free
+
+
+        Else
+            Me.ToolStripStatusLabel5.Text = Nothing
+            Me.ToolStripStatusLabel6.Text = Nothing
+            Me.ToolStripStatusLabel13.Text = Nothing
+            Me.ToolStripStatusLabel15.Text = Nothing
+            Me.ToolStripStatusLabel17.Text = Nothing
+        End If
+    End Sub
+
+End Class
