@@ -105,7 +105,7 @@ Partial Public Class CustomThemeCreator
                         If Not split(1) = "false" Then
                             ' Image.FromFile throws if the file is missing or not an image, and it
                             ' keeps the file locked while the image is in use.
-                            BackgroundImage = Image.FromFile(Handle_Backslash(dir, 1) & split(1))
+                            BackgroundImage = ImageFromFile(Handle_Backslash(dir, 1) & split(1))
                             ofd1.FileName = Handle_Backslash(dir, 1) & split(1)
                         End If
                     Case "ssbackground"
@@ -114,12 +114,12 @@ Partial Public Class CustomThemeCreator
                         StatusStrip1.ForeColor = Check_Trans2(split(1))
                     Case "sslocation"
                         If Not split(1) = "false" Then
-                            ToolStripStatusLabel1.Image = Image.FromFile(Handle_Backslash(dir, 1) & split(1))
+                            ToolStripStatusLabel1.Image = ImageFromFile(Handle_Backslash(dir, 1) & split(1))
                             ofd2.FileName = Handle_Backslash(dir, 1) & split(1)
                         End If
                     Case "sstotalgames"
                         If Not split(1) = "false" Then
-                            ToolStripStatusLabel2.Image = Image.FromFile(Handle_Backslash(dir, 1) & split(1))
+                            ToolStripStatusLabel2.Image = ImageFromFile(Handle_Backslash(dir, 1) & split(1))
                             ofd3.FileName = Handle_Backslash(dir, 1) & split(1)
                         End If
                 End Select
@@ -136,16 +136,16 @@ Partial Public Class CustomThemeCreator
         ' Extensions are tried in the order png, jpg, jpeg, gif, and the first one that exists is
         ' used.
         If System.IO.File.Exists(iconpath & vformat3) Then
-            ThemeIconToolStripMenuItem1.Image = Image.FromFile(iconpath & vformat3)
+            ThemeIconToolStripMenuItem1.Image = ImageFromFile(iconpath & vformat3)
             ofd5.FileName = iconpath & vformat3
         ElseIf System.IO.File.Exists(iconpath & vformat2) Then
-            ThemeIconToolStripMenuItem1.Image = Image.FromFile(iconpath & vformat2)
+            ThemeIconToolStripMenuItem1.Image = ImageFromFile(iconpath & vformat2)
             ofd5.FileName = iconpath & vformat2
         ElseIf System.IO.File.Exists(iconpath & vformat1) Then
-            ThemeIconToolStripMenuItem1.Image = Image.FromFile(iconpath & vformat1)
+            ThemeIconToolStripMenuItem1.Image = ImageFromFile(iconpath & vformat1)
             ofd5.FileName = iconpath & vformat1
         ElseIf System.IO.File.Exists(iconpath & vformat0) Then
-            ThemeIconToolStripMenuItem1.Image = Image.FromFile(iconpath & vformat0)
+            ThemeIconToolStripMenuItem1.Image = ImageFromFile(iconpath & vformat0)
             ofd5.FileName = iconpath & vformat0
         Else
             ' Without an icon the stored path is cleared, but the menu item keeps whatever image
@@ -154,5 +154,80 @@ Partial Public Class CustomThemeCreator
         End If
 
     End Sub
+
+    ''' <summary>
+    ''' Saves the sample as themes\<name>: themeinfo.txt with every key the import above and
+    ''' Read_Theme_Info read, the chosen images and the <name>_mnu menu icon copied beside it.
+    ''' </summary>
+    Private Sub SaveCurrentAsThemeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveCurrentAsThemeToolStripMenuItem.Click
+        Dim thmName As String = Trim(InputBox("Theme name:", SaveCurrentAsThemeToolStripMenuItem.Text))
+        If thmName = "" Then Exit Sub
+        Dim thmDir As String = Handle_Backslash(Application.StartupPath, 1) & "themes\" & thmName & "\"
+        If Not System.IO.Directory.Exists(thmDir) Then
+            ' A new theme gets its Theme menu item now, as Get_Custom_Themes gives it at start.
+            Dim mnu As New ToolStripMenuItem(thmName)
+            mnu.Tag = thmName
+            AddHandler mnu.Click, Sub() Set_Theme(thmName)
+            frmMain.ThemeToolStripMenuItem.DropDownItems.Add(mnu)
+            System.IO.Directory.CreateDirectory(thmDir)
+        End If
+        Dim a As AppearanceControl = TestMenuAppearance
+        Dim w As New System.IO.StreamWriter(thmDir & "themeinfo.txt")
+        w.WriteLine("btnchkborder=" & Theme_Color(a.ButtonAppearance.SelectedAppearance.Border))
+        w.WriteLine("btnchkbackground=" & Theme_Color(a.ButtonAppearance.CheckedAppearance.Background))
+        w.WriteLine("btnchkprsbackground=" & Theme_Color(a.ButtonAppearance.CheckedAppearance.PressedBackground))
+        w.WriteLine("btnchkselbackground=" & Theme_Color(a.ButtonAppearance.CheckedAppearance.SelectedBackground))
+        w.WriteLine("chkgradbegin=" & Theme_Color(a.ImageMarginAppearance.Normal.GradientBegin))
+        w.WriteLine("chkgradend=" & Theme_Color(a.ImageMarginAppearance.Normal.GradientEnd))
+        w.WriteLine("chkgradmid=" & Theme_Color(a.ImageMarginAppearance.Normal.GradientMiddle))
+        w.WriteLine("mnubackground=" & Theme_Color(TestMenu.BackColor))
+        w.WriteLine("mnuforeground=" & Theme_Color(TestMenu.ForeColor))
+        w.WriteLine("mnuitemborder=" & Theme_Color(a.MenuItemAppearance.Border))
+        w.WriteLine("mnuitemselborder=" & Theme_Color(a.MenuStripAppearance.Border))
+        w.WriteLine("mnuitemprsgradbegin=" & Theme_Color(a.MenuItemAppearance.PressedGradientBegin))
+        w.WriteLine("mnuitemprsgradend=" & Theme_Color(a.MenuItemAppearance.PressedGradientEnd))
+        w.WriteLine("mnuitemprsgradmiddle=" & Theme_Color(a.MenuItemAppearance.PressedGradientMiddle))
+        w.WriteLine("mnuitemselgradbegin=" & Theme_Color(a.MenuItemAppearance.SelectedGradientBegin))
+        w.WriteLine("mnuitemselgradend=" & Theme_Color(a.MenuItemAppearance.SelectedGradientEnd))
+        w.WriteLine("drdownbackground=" & Theme_Color(a.ToolStripAppearance.DropDownBackground))
+        w.WriteLine("drdownseperator=" & Theme_Color(a.SeparatorAppearance.Dark))
+        w.WriteLine("drdownhighlight=" & Theme_Color(a.MenuItemAppearance.Selected))
+        w.WriteLine("tabselbackground=" & Theme_Color(MyTabControl1.HeaderSelectedBackColor))
+        w.WriteLine("tabunselbackground=" & Theme_Color(MyTabControl1.HeaderBackColor))
+        w.WriteLine("tabselforeground=" & Theme_Color(MyTabControl1.HeaderSelectedForeColor))
+        w.WriteLine("tabunselforeground=" & Theme_Color(MyTabControl1.HeaderForeColor))
+        w.WriteLine("lvbackground=" & Theme_Color(MyListView1.BackColor))
+        w.WriteLine("lvforeground=" & Theme_Color(MyListView1.ForeColor))
+        w.WriteLine("lvgridlines=" & Theme_Color(MyListView1.GridLineColor))
+        w.WriteLine("lvhighlight=" & Theme_Color(MyListView1.ItemHighlightColor))
+        w.WriteLine("frmbackground=" & Theme_Color(BackColor))
+        w.WriteLine("ssbackground=" & Theme_Color(StatusStrip1.BackColor))
+        w.WriteLine("ssforeground=" & Theme_Color(StatusStrip1.ForeColor))
+        ' The reader lowercases each line, so these file names are written in lower case.
+        w.WriteLine("frmimage=" & Theme_Image(ofd1.FileName, thmDir, LCase(thmName) & "_bg"))
+        w.WriteLine("sslocation=" & Theme_Image(ofd2.FileName, thmDir, LCase(thmName) & "_loc"))
+        w.WriteLine("sstotalgames=" & Theme_Image(ofd3.FileName, thmDir, LCase(thmName) & "_tot"))
+        w.Close()
+        Theme_Image(ofd5.FileName, thmDir, thmName & "_mnu")
+    End Sub
+
+    ''' <summary>
+    ''' Copies a chosen image into the theme folder as baseName plus its extension and returns that
+    ''' file name; "false" (no image) when none was chosen.
+    ''' </summary>
+    Private Function Theme_Image(ByVal src As String, ByVal thmDir As String, ByVal baseName As String) As String
+        If src = Nothing Then Return "false"
+        Dim fName As String = baseName & LCase(System.IO.Path.GetExtension(src))
+        ' An imported theme saved under its own name already has the file in place.
+        If LCase(src) <> LCase(thmDir & fName) Then System.IO.File.Copy(src, thmDir & fName, True)
+        Return fName
+    End Function
+
+    'a colour in the form Check_Trans2 reads: its name, or ARGB as eight hex digits
+    Private Function Theme_Color(ByVal c As Color) As String
+        If c.IsNamedColor Then Return c.Name
+        Return c.ToArgb.ToString("x8")
+    End Function
+
 
 End Class

@@ -25,7 +25,7 @@ Partial Class CustomThemeCreator
         End If
         ' Image.FromFile keeps the file open until the image is disposed, so the chosen file stays
         ' locked while it is shown.
-        ThemeIconToolStripMenuItem1.Image = System.Drawing.Image.FromFile(ofd5.FileName)
+        ThemeIconToolStripMenuItem1.Image = ImageFromFile(ofd5.FileName)
     End Sub
 
     Private Sub BackgroundToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BackgroundToolStripMenuItem.Click

@@ -131,6 +131,36 @@ Partial Public Class CustomThemeCreator
         col.Dispose()
     End Sub
 
+    Private Sub SelectColorToolStripMenuItem9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SelectColorToolStripMenuItem9.Click
+        Dim col As New ColorChooser1
+        col.Color = MyListView1.GridLineColor
+        If col.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+            MyListView1.GridLineColor = col.Color
+            MyListView2.GridLineColor = col.Color
+        End If
+        col.Dispose()
+    End Sub
+
+    Private Sub SetTransparentToolStripMenuItem9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetTransparentToolStripMenuItem9.Click
+        MyListView1.GridLineColor = Color.Transparent
+        MyListView2.GridLineColor = Color.Transparent
+    End Sub
+
+    Private Sub SelectColorToolStripMenuItem10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SelectColorToolStripMenuItem10.Click
+        Dim col As New ColorChooser1
+        col.Color = MyListView1.ItemHighlightColor
+        If col.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+            MyListView1.ItemHighlightColor = col.Color
+            MyListView2.ItemHighlightColor = col.Color
+        End If
+        col.Dispose()
+    End Sub
+
+    Private Sub SetTransparentToolStripMenuItem10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetTransparentToolStripMenuItem10.Click
+        MyListView1.ItemHighlightColor = Color.Transparent
+        MyListView2.ItemHighlightColor = Color.Transparent
+    End Sub
+
     '================================================================================
     'set the background image to the listview
     '================================================================================
@@ -167,7 +197,7 @@ Partial Public Class CustomThemeCreator
             ' Image.FromFile keeps the file open for as long as the image lives, so the chosen
             ' picture cannot be replaced or deleted on disk while it is shown. A file that has an
             ' accepted extension but no valid image data makes this call throw.
-            Me.BackgroundImage = Image.FromFile(ofd1.FileName)
+            Me.BackgroundImage = ImageFromFile(ofd1.FileName)
         End If
     End Sub
 
@@ -263,7 +293,7 @@ Partial Public Class CustomThemeCreator
             End If
             ' The picture is used as the status label's icon, and the file stays open for as long
             ' as the image is in use.
-            ToolStripStatusLabel1.Image = Image.FromFile(ofd2.FileName)
+            ToolStripStatusLabel1.Image = ImageFromFile(ofd2.FileName)
         End If
     End Sub
 
@@ -290,7 +320,7 @@ Partial Public Class CustomThemeCreator
             End If
             ' The total-games icon goes on the second status label, while the location icon goes
             ' on the first.
-            ToolStripStatusLabel2.Image = Image.FromFile(ofd3.FileName)
+            ToolStripStatusLabel2.Image = ImageFromFile(ofd3.FileName)
         End If
     End Sub
 
@@ -508,5 +538,22 @@ Partial Public Class CustomThemeCreator
 #End Region
 
 #End Region
+
+    ''' <summary>
+    ''' Reads a colour as themeinfo.txt holds it, which is Color.Name (lowercased by the readers):
+    ''' a colour's name such as "transparent" or "black", or eight hex digits of ARGB such as
+    ''' "ff000080".
+    ''' </summary>
+    Public Shared Function Check_Trans2(ByVal colText As String) As Color
+        Dim argb As Integer
+        If colText.Length = 8 AndAlso Integer.TryParse(colText, Globalization.NumberStyles.HexNumber, Nothing, argb) Then
+            Return Color.FromArgb(argb)
+        End If
+        Return Color.FromName(colText)
+    End Function
+
+    Public Shared Function Remove_CrLf(ByVal lineText As String) As String
+        Return lineText.Replace(vbCr, "").Replace(vbLf, "")
+    End Function
 
 End Class

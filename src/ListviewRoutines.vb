@@ -25,24 +25,24 @@ Module ListviewRoutines
                     ' must end in a separator: "C:\covers\flat\" with "ABC" gives
                     ' "C:\covers\flat\ABC.png".
                     If System.IO.File.Exists(myset_flat_location & lvi.SubItems(0).Text & ".png") Then
-                        Covers_Display.PictureBox1.Image = Image.FromFile(myset_flat_location & lvi.SubItems(0).Text & ".png")
+                        Covers_Display.PictureBox1.Image = ImageFromFile(myset_flat_location & lvi.SubItems(0).Text & ".png")
                     Else
                         Covers_Display.PictureBox1.Image = EmbeddedImage("Wii_Game_Manager.noimageflat.png")
                     End If
                     If System.IO.File.Exists(myset_3d_location & lvi.SubItems(0).Text & ".png") Then
-                        Covers_Display.PictureBox2.Image = Image.FromFile(myset_3d_location & lvi.SubItems(0).Text & ".png")
+                        Covers_Display.PictureBox2.Image = ImageFromFile(myset_3d_location & lvi.SubItems(0).Text & ".png")
                     Else
                         Covers_Display.PictureBox2.Image = EmbeddedImage("Wii_Game_Manager.noimage3d.png")
                     End If
                     If System.IO.File.Exists(myset_disc_location & lvi.SubItems(0).Text & ".png") Then
                         ' Disc art goes to PictureBox4 and full art to PictureBox3, not in
                         ' box-number order.
-                        Covers_Display.PictureBox4.Image = Image.FromFile(myset_disc_location & lvi.SubItems(0).Text & ".png")
+                        Covers_Display.PictureBox4.Image = ImageFromFile(myset_disc_location & lvi.SubItems(0).Text & ".png")
                     Else
                         Covers_Display.PictureBox4.Image = EmbeddedImage("Wii_Game_Manager.noimagedisc.png")
                     End If
                     If System.IO.File.Exists(myset_full_location & lvi.SubItems(0).Text & ".png") Then
-                        Covers_Display.PictureBox3.Image = Image.FromFile(myset_full_location & lvi.SubItems(0).Text & ".png")
+                        Covers_Display.PictureBox3.Image = ImageFromFile(myset_full_location & lvi.SubItems(0).Text & ".png")
                     Else
                         Covers_Display.PictureBox3.Image = EmbeddedImage("Wii_Game_Manager.noimagefull.png")
                     End If
@@ -62,7 +62,7 @@ Module ListviewRoutines
                         Exit Sub
                     Case "flat"
                         If System.IO.File.Exists(myset_flat_location & lvi.SubItems(0).Text & ".png") Then
-                            frmMain.PictureBox1.Image = Image.FromFile(myset_flat_location & lvi.SubItems(0).Text & ".png")
+                            frmMain.PictureBox1.Image = ImageFromFile(myset_flat_location & lvi.SubItems(0).Text & ".png")
                             ' Set_Picturebox_Dimensions also calls Save_Settings, so every hover
                             ' that reaches a cover case writes the settings.
                             Set_Picturebox_Dimensions("flat")
@@ -72,7 +72,7 @@ Module ListviewRoutines
                         End If
                     Case "3d"
                         If System.IO.File.Exists(myset_3d_location & lvi.SubItems(0).Text & ".png") Then
-                            frmMain.PictureBox1.Image = Image.FromFile(myset_3d_location & lvi.SubItems(0).Text & ".png")
+                            frmMain.PictureBox1.Image = ImageFromFile(myset_3d_location & lvi.SubItems(0).Text & ".png")
                             Set_Picturebox_Dimensions("3d")
                         Else
                             frmMain.PictureBox1.Image = EmbeddedImage("Wii_Game_Manager.noimage3d.png")
@@ -80,7 +80,7 @@ Module ListviewRoutines
                         End If
                     Case "disc"
                         If System.IO.File.Exists(myset_disc_location & lvi.SubItems(0).Text & ".png") Then
-                            frmMain.PictureBox1.Image = Image.FromFile(myset_disc_location & lvi.SubItems(0).Text & ".png")
+                            frmMain.PictureBox1.Image = ImageFromFile(myset_disc_location & lvi.SubItems(0).Text & ".png")
                             Set_Picturebox_Dimensions("disc")
                         Else
                             frmMain.PictureBox1.Image = EmbeddedImage("Wii_Game_Manager.noimagedisc.png")
@@ -88,7 +88,7 @@ Module ListviewRoutines
                         End If
                     Case "full"
                         If System.IO.File.Exists(myset_full_location & lvi.SubItems(0).Text & ".png") Then
-                            frmMain.PictureBox1.Image = Image.FromFile(myset_full_location & lvi.SubItems(0).Text & ".png")
+                            frmMain.PictureBox1.Image = ImageFromFile(myset_full_location & lvi.SubItems(0).Text & ".png")
                             Set_Picturebox_Dimensions("full")
                         Else
                             frmMain.PictureBox1.Image = EmbeddedImage("Wii_Game_Manager.noimagefull.png")
@@ -103,6 +103,18 @@ Module ListviewRoutines
             End If
         Catch
         End Try
+    End Sub
+
+    Public Sub SelectAllItems(ByVal lv As ListView)
+        For Each item As ListViewItem In lv.Items
+            item.Selected = True
+        Next
+    End Sub
+
+    Public Sub DeselectAllItems(ByVal lv As ListView)
+        For Each item As ListViewItem In lv.Items
+            item.Selected = False
+        Next
     End Sub
 
 End Module

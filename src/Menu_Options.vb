@@ -114,13 +114,13 @@ Module Menu_Options
                 ' added below.
                 Dim theme_directory As String = Handle_Backslash(System.Windows.Forms.Application.StartupPath, 1) & "themes" & "\" & myset_theme & "\" & myset_theme & "_mnu"
                 If System.IO.File.Exists(theme_directory & strPNG) Then
-                    DirectCast(mnu, ToolStripMenuItem).Image = Bitmap.FromFile(theme_directory & strPNG)
+                    DirectCast(mnu, ToolStripMenuItem).Image = ImageFromFile(theme_directory & strPNG)
                 ElseIf System.IO.File.Exists(theme_directory & strJPG) Then
-                    DirectCast(mnu, ToolStripMenuItem).Image = Bitmap.FromFile(theme_directory & strJPG)
+                    DirectCast(mnu, ToolStripMenuItem).Image = ImageFromFile(theme_directory & strJPG)
                 ElseIf System.IO.File.Exists(theme_directory & strJPEG) Then
-                    DirectCast(mnu, ToolStripMenuItem).Image = Bitmap.FromFile(theme_directory & strJPEG)
+                    DirectCast(mnu, ToolStripMenuItem).Image = ImageFromFile(theme_directory & strJPEG)
                 ElseIf System.IO.File.Exists(theme_directory & strGIF) Then
-                    DirectCast(mnu, ToolStripMenuItem).Image = Bitmap.FromFile(theme_directory & strGIF)
+                    DirectCast(mnu, ToolStripMenuItem).Image = ImageFromFile(theme_directory & strGIF)
                 Else
                     'Do nothing if seperator
                     If mnu.GetType.ToString = "System.Windows.Forms.ToolStripSeparator" Then

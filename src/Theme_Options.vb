@@ -217,15 +217,15 @@ Module Theme_Options
                         ' The literal "false" means no image. The value is already lowercased, so
                         ' "False" matches as well. Image.FromFile keeps the file open until the
                         ' image is disposed.
-                        If Not tmparray(1) = "false" Then frmMain.BackgroundImage = Image.FromFile(Common_Functions.Handle_Backslash(thmDir, 1) & tmparray(1))
+                        If Not tmparray(1) = "false" Then frmMain.BackgroundImage = ImageFromFile(Common_Functions.Handle_Backslash(thmDir, 1) & tmparray(1))
                     Case Is = "ssbackground"
                         frmMain.ss1.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
                     Case Is = "ssforeground"
                         frmMain.ss1.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
                     Case Is = "sslocation"
-                        If Not tmparray(1) = "false" Then frmMain.ToolStripStatusLabel3.Image = Image.FromFile(Common_Functions.Handle_Backslash(thmDir, 1) & tmparray(1))
+                        If Not tmparray(1) = "false" Then frmMain.ToolStripStatusLabel3.Image = ImageFromFile(Common_Functions.Handle_Backslash(thmDir, 1) & tmparray(1))
                     Case Is = "sstotalgames"
-                        If Not tmparray(1) = "false" Then frmMain.ToolStripStatusLabel4.Image = Image.FromFile(Common_Functions.Handle_Backslash(thmDir, 1) & tmparray(1))
+                        If Not tmparray(1) = "false" Then frmMain.ToolStripStatusLabel4.Image = ImageFromFile(Common_Functions.Handle_Backslash(thmDir, 1) & tmparray(1))
                 End Select
             End If
         Loop
@@ -297,6 +297,7 @@ Module Theme_Options
         End If
 
         Read_Theme_Info(thdir)
+        Select_Checked_Menus()
 
     End Sub
 
@@ -473,7 +474,7 @@ Module Theme_Options
         If hasImage = 4 Then
             ' For mode 4 a missing file is ignored and the current background stays as it is.
             If themeImage <> Nothing AndAlso File.Exists(themeImage) Then
-                frmMain.BackgroundImage = Image.FromFile(themeImage)
+                frmMain.BackgroundImage = ImageFromFile(themeImage)
             End If
             Exit Sub
         End If

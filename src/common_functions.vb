@@ -91,7 +91,7 @@ Module Common_Functions
         End Select
     End Function
 
-    Public Function Handle_Backslash(ByVal procText As String, ByVal Add_Rem As Integer)
+    Public Function Handle_Backslash(ByVal procText As String, Optional ByVal Add_Rem As Integer = 0)
         Select Case Add_Rem
             Case 0
                 If Right(procText, 1) = "\" Then
@@ -103,6 +103,16 @@ Module Common_Functions
                 End If
         End Select
         Return procText
+    End Function
+
+    ''' <summary>
+    ''' Loads a picture through .NET file IO (which follows MONO_IOMAP; Image.FromFile hands the path
+    ''' to GDI+) and returns a copy, so neither the file nor a stream stays open.
+    ''' </summary>
+    Public Function ImageFromFile(ByVal fName As String) As Image
+        Using ms As New IO.MemoryStream(IO.File.ReadAllBytes(fName)), img As Image = Image.FromStream(ms)
+            Return New Bitmap(img)
+        End Using
     End Function
 
     Public Function Remove_Garbage_Chars(ByVal procText As String)
@@ -1113,6 +1123,7 @@ SkipAllFull:
         myset_program_language = menuItem.Tag
         Save_Settings()
         Apply_Language()
+        Select_Checked_Menus()
     End Sub
 
     Private Sub Update_XML()
@@ -1197,6 +1208,14 @@ SkipAllFull:
         sizeText = "Height : " & textSize.Height.ToString() & ", Width: " & textSize.Width.ToString()
 
         Return textSize.Width.ToString()
+    End Function
+
+    ''' <summary>
+    ''' The folder of a file path, ending in a backslash: "C:\themes\Dark\themeinfo.txt" gives
+    ''' "C:\themes\Dark\".
+    ''' </summary>
+    Public Function GetDirFromPath(ByVal filePath As String) As String
+        Return Left(filePath, InStrRev(filePath, "\"))
     End Function
 
 End Module

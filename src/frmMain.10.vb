@@ -229,6 +229,7 @@ Partial Public Class frmMain
         ' Saved right away. Select_All_Folder passes this flag to GetFilesRecursive.
         myset_recurse = Swap_Boolean(myset_recurse)
         Save_Settings()
+        Select_Checked_Menus()
     End Sub
 #End Region
 

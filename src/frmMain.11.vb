@@ -63,7 +63,7 @@ Partial Public Class frmMain
     ''' shown, 60 when myset_cover_display is "none". For a form 1000 wide, the tab is 780 and the
     ''' lists 772 with covers, or 940 and 932 without.
     ''' </summary>
-    Private Sub frmMain_Resize(sender As Object, e As EventArgs)
+    Private Sub frmMain_Resize(sender As Object, e As EventArgs) Handles Me.Resize
         If Not myset_cover_display = "none" Then
             MyTabControl1.Width = Me.Width - 220
             lv1.Width = MyTabControl1.Width - 8
@@ -133,15 +133,16 @@ Partial Public Class frmMain
     ''' <summary>
     ''' PictureBox1 is hidden only while a drag-resize is in progress, and ResizeEnd shows it again.
     ''' </summary>
-    Private Sub frmMain_ResizeBegin(sender As Object, e As EventArgs)
+    Private Sub frmMain_ResizeBegin(sender As Object, e As EventArgs) Handles Me.ResizeBegin
         PictureBox1.Visible = False
     End Sub
-    Private Sub frmMain_ResizeEnd(sender As Object, e As EventArgs)
+    Private Sub frmMain_ResizeEnd(sender As Object, e As EventArgs) Handles Me.ResizeEnd
         PictureBox1.Visible = True
     End Sub
     Private Sub SaveWindowSizeAndPositionOnExitToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles SaveWindowSizeAndPositionOnExitToolStripMenuItem.Click
         myset_savesize = Swap_Boolean(myset_savesize)
         Save_Settings()
+        Select_Checked_Menus()
     End Sub
 
 
@@ -183,6 +184,10 @@ Partial Public Class frmMain
                 rtb1.Text = locNode.InnerXml
             End If
         End If
+    End Sub
+
+    Private Sub DownloadUpdatedTitlestxtToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles DownloadUpdatedTitlestxtToolStripMenuItem.Click
+        Check_For_Titles()
     End Sub
 
     Private Sub DownloadUpdatedWiitdbxmlToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles DownloadUpdatedWiitdbxmlToolStripMenuItem.Click
@@ -252,6 +257,12 @@ Partial Public Class frmMain
         For Each mnuitem As ToolStripItem In MenuStrip1.Items
             Call search(mnuitem, MenuStrip1.ForeColor)
         Next
+    End Sub
+    ''' <summary>
+    ''' The same for the drop-down items of a top menu item when the mouse enters it.
+    ''' </summary>
+    Private Sub TopMenuItems_MouseEnter(sender As System.Object, e As System.EventArgs) Handles OpenToolStripMenuItem.MouseEnter, CoversToolStripMenuItem.MouseEnter, TitlesToolStripMenuItem.MouseEnter, ExportToolStripMenuItem.MouseEnter, OptionsToolStripMenuItem.MouseEnter, HelpToolStripMenuItem.MouseEnter
+        Call search(CType(sender, ToolStripItem), MenuStrip1.ForeColor)
     End Sub
     Private Sub ThemeCreatorToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ThemeCreatorToolStripMenuItem.Click
         CustomThemeCreator.ShowDialog(Me)
@@ -440,6 +451,7 @@ Partial Public Class frmMain
         myset_program_language = "English"
         Save_Settings()
         Apply_Language()
+        Select_Checked_Menus()
     End Sub
 #End Region
 
@@ -490,7 +502,7 @@ Partial Public Class frmMain
     ''' Passes only the first two characters of the chosen drive, e.g. "E:\" gives "E: init -f".
     ''' Nothing runs if wbfs_file.exe is not in the startup folder.
     ''' </summary>
-    Private Sub WBFSToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub WBFSToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles WBFSToolStripMenuItem.Click
         Populate_WBFS_Drives(1)
         select_drive.Text = langConst40
         If select_drive.ShowDialog(Me) = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
@@ -556,7 +568,7 @@ Partial Public Class frmMain
     ''' fat32format runs through the shell in a visible window. Exit codes 0, 1 and 32 get their own
     ''' messages, and any other code gets the generic failure message.
     ''' </summary>
-    Private Sub Fat32ToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Fat32ToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles Fat32ToolStripMenuItem.Click
         Populate_WBFS_Drives(1)
         select_drive.Text = langConst56
         If select_drive.ShowDialog(Me) = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
@@ -584,20 +596,38 @@ Partial Public Class frmMain
     End Sub
 #End Region
 
+#Region "lv1"
+    Private Sub WbfsIsoFilesToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles WbfsIsoFilesToolStripMenuItem.Click
+        Add_Wbfs_Iso_Files_To_Listview(".wbfs", lv1, 0, False, Nothing)
+        Update_Statusbar()
+    End Sub
+
+    Private Sub IsoFilesToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles IsoFilesToolStripMenuItem.Click
+        Add_Wbfs_Iso_Files_To_Listview(".iso", lv1, 0, False, Nothing)
+        Update_Statusbar()
+    End Sub
+    Private Sub lv1_ColumnClick(sender As Object, e As System.Windows.Forms.ColumnClickEventArgs) Handles lv1.ColumnClick
+        SortMyListView(lv1, e.Column, False, False, True)
+    End Sub
+    Private Sub lv1_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles lv1.KeyPress
+        e.Handled = True
+    End Sub
+#End Region
+
 #Region "lv6"
-    Private Sub OpenwbfsFilesListBToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub OpenwbfsFilesListBToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles OpenwbfsFilesListBToolStripMenuItem.Click
         Add_Wbfs_Iso_Files_To_Listview(".wbfs", lv6, 1, False, Nothing)
         Update_Statusbar()
     End Sub
 
-    Private Sub OpenisoFilesListBToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub OpenisoFilesListBToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles OpenisoFilesListBToolStripMenuItem.Click
         Add_Wbfs_Iso_Files_To_Listview(".iso", lv6, 1, False, Nothing)
         Update_Statusbar()
     End Sub
-    Private Sub lv6_ColumnClick(sender As Object, e As System.Windows.Forms.ColumnClickEventArgs)
+    Private Sub lv6_ColumnClick(sender As Object, e As System.Windows.Forms.ColumnClickEventArgs) Handles lv6.ColumnClick
         SortMyListView(lv6, e.Column, False, False, True)
     End Sub
-    Private Sub lv6_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub lv6_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles lv6.KeyPress
         ' Marks every key press as handled, so typed characters never reach the list's default
         ' handling.
         e.Handled = True
@@ -605,7 +635,11 @@ Partial Public Class frmMain
 #End Region
 
 #Region "WBFS Partition"
-    Private Sub OpenWBFSPartitionListBToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub WBFSPartitionToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles WBFSPartitionToolStripMenuItem.Click
+        Add_WBFS_Partition_To_Listview(lv1, 0, False)
+        Update_Statusbar()
+    End Sub
+    Private Sub OpenWBFSPartitionListBToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles OpenWBFSPartitionListBToolStripMenuItem.Click
         Add_WBFS_Partition_To_Listview(lv6, 1, False)
         Update_Statusbar()
     End Sub

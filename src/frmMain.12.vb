@@ -19,7 +19,42 @@ Partial Public Class frmMain
     Friend WithEvents ToolStripStatusLabel15 As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents ToolStripStatusLabel17 As System.Windows.Forms.ToolStripStatusLabel
 
-    Private Sub lv6_MouseClick(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub lv1_MouseClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles lv1.MouseClick
+        ' List A shows the other "select all not in list" item of each pair that List B shows.
+        If e.Button = Windows.Forms.MouseButtons.Right Then
+            If lv1.SelectedItems(0).SubItems(4).Text = ".iso" Then
+                SelectAllTitlesNotInListAToolStripMenuItem.Visible = False
+                SelectAllTitlesNotInListBToolStripMenuItem2.Visible = True
+                cmsiso.Show(MousePosition)
+            ElseIf lv1.SelectedItems(0).SubItems(4).Text = ".wbfs" Then
+                SelectAllTitlesNotInListBToolStripMenuItem.Visible = False
+                SelectAllTitlesNotInListBToolStripMenuItem1.Visible = True
+                cmswbfs.Show(MousePosition)
+            ElseIf lv1.SelectedItems(0).SubItems(4).Text = "WBFS" Then
+                SelectAllTitlesNotInListAToolStripMenuItem1.Visible = False
+                SelectAllTitlesNotInListBToolStripMenuItem3.Visible = True
+                cmswbfsdrive.Show(MousePosition)
+            End If
+        End If
+    End Sub
+
+    Private Sub lv1_MouseDoubleClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles lv1.MouseDoubleClick
+        Label2.Text = lv1.SelectedItems(0).SubItems(0).Text + " " + lv1.SelectedItems(0).SubItems(1).Text
+        XML_Parse(lv1.SelectedItems(0).SubItems(0).Text)
+        MyTabControl1.SelectedIndex = 3
+    End Sub
+
+    Private Sub lv1_MouseLeave(sender As Object, e As System.EventArgs) Handles lv1.MouseLeave
+        If MyTabControl1.SelectedIndex <> 3 Then
+            PictureBox1.Image = Nothing
+        End If
+    End Sub
+
+    Private Sub lv1_MouseMove(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles lv1.MouseMove
+        Populate_Picturebox(lv1)
+    End Sub
+
+    Private Sub lv6_MouseClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles lv6.MouseClick
 
         If e.Button = Windows.Forms.MouseButtons.Right Then
             ' Column 4 holds the entry type, and that picks which context menu opens. Any other
@@ -44,7 +79,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub lv6_MouseDoubleClick(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub lv6_MouseDoubleClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles lv6.MouseDoubleClick
 
         Dim Game_Code As String = lv6.SelectedItems(0).SubItems(0).Text
         Label2.Text = Game_Code + " " + lv6.SelectedItems(0).SubItems(1).Text
@@ -53,45 +88,45 @@ Partial Public Class frmMain
         MyTabControl1.SelectedIndex = 3
     End Sub
 
-    Private Sub lv6_MouseLeave(sender As Object, e As System.EventArgs)
+    Private Sub lv6_MouseLeave(sender As Object, e As System.EventArgs) Handles lv6.MouseLeave
         ' The cover stays visible while tab 3 shows the details for the double-clicked title.
         If MyTabControl1.SelectedIndex <> 3 Then
             PictureBox1.Image = Nothing
         End If
     End Sub
 
-    Private Sub lv6_MouseMove(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub lv6_MouseMove(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles lv6.MouseMove
         Populate_Picturebox(lv6)
     End Sub
 
     ''' <summary>
     ''' Every "select all not in list" entry runs the same routine, whichever menu it sits in.
     ''' </summary>
-    Private Sub SelectAllTitlesNotInListBToolStripMenuItem_Click(sender As Object, e As System.EventArgs)
+    Private Sub SelectAllTitlesNotInListBToolStripMenuItem_Click(sender As Object, e As System.EventArgs) Handles SelectAllTitlesNotInListBToolStripMenuItem.Click
         Select_All_List()
     End Sub
 
-    Private Sub SelectAllTitlesNotInListBToolStripMenuItem1_Click(sender As Object, e As System.EventArgs)
+    Private Sub SelectAllTitlesNotInListBToolStripMenuItem1_Click(sender As Object, e As System.EventArgs) Handles SelectAllTitlesNotInListBToolStripMenuItem1.Click
         Select_All_List()
     End Sub
 
-    Private Sub SelectAllTitlesNotInListAToolStripMenuItem1_Click(sender As Object, e As System.EventArgs)
+    Private Sub SelectAllTitlesNotInListAToolStripMenuItem1_Click(sender As Object, e As System.EventArgs) Handles SelectAllTitlesNotInListAToolStripMenuItem1.Click
         Select_All_List()
     End Sub
 
-    Private Sub SelectAllTitlesNotInListBToolStripMenuItem3_Click(sender As Object, e As System.EventArgs)
+    Private Sub SelectAllTitlesNotInListBToolStripMenuItem3_Click(sender As Object, e As System.EventArgs) Handles SelectAllTitlesNotInListBToolStripMenuItem3.Click
         Select_All_List()
     End Sub
 
-    Private Sub SelectAllTitlesNotInListAToolStripMenuItem_Click(sender As Object, e As System.EventArgs)
+    Private Sub SelectAllTitlesNotInListAToolStripMenuItem_Click(sender As Object, e As System.EventArgs) Handles SelectAllTitlesNotInListAToolStripMenuItem.Click
         Select_All_List()
     End Sub
 
-    Private Sub SelectAllTitlesNotInListBToolStripMenuItem2_Click(sender As Object, e As System.EventArgs)
+    Private Sub SelectAllTitlesNotInListBToolStripMenuItem2_Click(sender As Object, e As System.EventArgs) Handles SelectAllTitlesNotInListBToolStripMenuItem2.Click
         Select_All_List()
     End Sub
 
-    Private Sub TransferToAnotherWBFSPartitionToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub TransferToAnotherWBFSPartitionToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles TransferToAnotherWBFSPartitionToolStripMenuItem.Click
         Populate_WBFS_Drives(0)
 
         select_drive.Text = language.langConst36
@@ -129,11 +164,11 @@ Partial Public Class frmMain
         Next
     End Sub
 
-    Private Sub DonateToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub DonateToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles DonateToolStripMenuItem.Click
         MsgBox("If you would like to donate, you can send a gift via paypal to donate@mail.example. Thank you for your support", MsgBoxStyle.Information, "How To Donate")
     End Sub
 
-    Private Sub ShowAllCoversAvailableToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ShowAllCoversAvailableToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ShowAllCoversAvailableToolStripMenuItem.Click
         ' Toggles the cover window, which is owned by this form while shown.
         If Covers_Display.Visible = True Then
             Covers_Display.Hide()
@@ -143,8 +178,81 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Delegate Sub UpdateTextBoxDelegate(ByVal Text As String)
-    Private Delegate Sub UpdateTextBox2Delegate(ByVal Text As String)
+    'Menu Covers: cover shown in the main window (Set_Picturebox_Dimensions saves the setting)
+    Private Sub HideCoversToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles HideCoversToolStripMenuItem.Click
+        Set_Picturebox_Dimensions("none")
+        frmMain_Resize(Nothing, Nothing)
+        Select_Checked_Menus()
+    End Sub
+    Private Sub ShowFlatCoverToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ShowFlatCoverToolStripMenuItem.Click
+        Set_Picturebox_Dimensions("flat")
+        frmMain_Resize(Nothing, Nothing)
+        Select_Checked_Menus()
+    End Sub
+    Private Sub Show3dCoverToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles Show3dCoverToolStripMenuItem.Click
+        Set_Picturebox_Dimensions("3d")
+        frmMain_Resize(Nothing, Nothing)
+        Select_Checked_Menus()
+    End Sub
+    Private Sub ShowDiscCoverToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ShowDiscCoverToolStripMenuItem.Click
+        Set_Picturebox_Dimensions("disc")
+        frmMain_Resize(Nothing, Nothing)
+        Select_Checked_Menus()
+    End Sub
+    Private Sub ShowFullCoverToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ShowFullCoverToolStripMenuItem.Click
+        Set_Picturebox_Dimensions("full")
+        frmMain_Resize(Nothing, Nothing)
+        Select_Checked_Menus()
+    End Sub
+
+    ''' <summary>
+    ''' Queues missing covers ("flat", "3d", "disc", "full", "all") or, for "report", shows the missing
+    ''' covers report, of all (lvType 0) or the selected (1) games of the list on the open tab.
+    ''' </summary>
+    Private Sub Covers_Job(ByVal job As String, ByVal lvType As Integer)
+        Dim lv As MyListView = Nothing
+        If MyTabControl1.SelectedIndex = 0 Then lv = lv1
+        If MyTabControl1.SelectedIndex = 1 Then lv = lv6
+        If lv Is Nothing Then MsgBox(langconst60, MsgBoxStyle.Information, langConst02) : Exit Sub
+        If job = "report" Then Missing_Covers_Report(lvType, lv) Else Queue_Images_To_Download(job, lvType, lv)
+    End Sub
+    Private Sub DownloadAllMissingCoversToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles DownloadAllMissingCoversToolStripMenuItem.Click
+        Covers_Job("all", 0)
+    End Sub
+    Private Sub DownloadAllMissingFlatCoversToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles DownloadAllMissingFlatCoversToolStripMenuItem.Click
+        Covers_Job("flat", 0)
+    End Sub
+    Private Sub DownloadAllMissing3dCoversToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles DownloadAllMissing3dCoversToolStripMenuItem.Click
+        Covers_Job("3d", 0)
+    End Sub
+    Private Sub DownloadAllMissingDiscCoversToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles DownloadAllMissingDiscCoversToolStripMenuItem.Click
+        Covers_Job("disc", 0)
+    End Sub
+    Private Sub DownloadAllMissingFullCoversToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles DownloadAllMissingFullCoversToolStripMenuItem.Click
+        Covers_Job("full", 0)
+    End Sub
+    Private Sub DownloadSelectedMissingCoversToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles DownloadSelectedMissingCoversToolStripMenuItem.Click
+        Covers_Job("all", 1)
+    End Sub
+    Private Sub DownloadSelectedMissingFlatCoversToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles DownloadSelectedMissingFlatCoversToolStripMenuItem.Click
+        Covers_Job("flat", 1)
+    End Sub
+    Private Sub DownloadSelectedMissing3dCoversToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles DownloadSelectedMissing3dCoversToolStripMenuItem.Click
+        Covers_Job("3d", 1)
+    End Sub
+    Private Sub DownloadSelectedMissingDiscCoversToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles DownloadSelectedMissingDiscCoversToolStripMenuItem.Click
+        Covers_Job("disc", 1)
+    End Sub
+    Private Sub DownloadSelectedMissingFullCoversToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles DownloadSelectedMissingFullCoversToolStripMenuItem.Click
+        Covers_Job("full", 1)
+    End Sub
+    Private Sub ShowMissingCoversReportToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ShowMissingCoversReportToolStripMenuItem.Click
+        Covers_Job("report", 0)
+    End Sub
+    Private Sub ShowSelectedMissingCoversReportToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ShowSelectedMissingCoversReportToolStripMenuItem.Click
+        Covers_Job("report", 1)
+    End Sub
+
 
     Sub MeasureText()
         Dim g As Graphics = Graphics.FromHwnd(Progress.Handle)

@@ -15,7 +15,7 @@ Partial Public Class frmMain
     Public List_B_Location As String 'Listview B Path
 
     'cleans up process, and exits
-    Private Sub frmMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Closing is refused while the queue still holds jobs. TimeToGo = "end" makes Timer1 clear
         ' the queue and exit on its next tick. The window size and position below are saved even
         ' when the close is cancelled.
@@ -32,7 +32,7 @@ Partial Public Class frmMain
     End Sub
 
     'select all programs, f5 refresh, or jump to a title by its first letter
-    Private Sub frmMain_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub frmMain_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' Only tabs 0 and 1 hold game lists, so key presses on any other tab are swallowed.
         If MyTabControl1.SelectedIndex <> 0 And MyTabControl1.SelectedIndex <> 1 Then
             e.Handled = True
@@ -127,7 +127,7 @@ Partial Public Class frmMain
     End Sub
 
     'Initialize Everything
-    Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim WBFSVersion As String = Check_WBFS_Version()
         Const WBFS_CorrectVersion As String = "2.9"
         ' Any result other than exactly "2.9" logs a replacement and deletes wbfs_file.exe from
@@ -226,6 +226,7 @@ Partial Public Class frmMain
     Private Sub ForceWBFSModeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ForceWBFSModeToolStripMenuItem.Click
         myset_force_wbfs = CType(Swap_Boolean(myset_force_wbfs), Boolean)
         Save_Settings()
+        Select_Checked_Menus()
     End Sub
 
     'Menu Change Copy Option
@@ -233,17 +234,117 @@ Partial Public Class frmMain
         ' The three copy menu items store 0, 1 and 2 in myset_copy_option.
         myset_copy_option = 0
         Save_Settings()
+        Select_Checked_Menus()
     End Sub
     Private Sub CopyAllPartitionsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CopyAllPartitionsToolStripMenuItem.Click
         myset_copy_option = 1
         Save_Settings()
+        Select_Checked_Menus()
     End Sub
     Private Sub Copy11ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Copy11ToolStripMenuItem.Click
         myset_copy_option = 2
         Save_Settings()
+        Select_Checked_Menus()
+    End Sub
+
+    'Menu Change Disc / Full Cover Download
+    Private Sub DownloadNormalCustomToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DownloadNormalCustomToolStripMenuItem1.Click
+        myset_disc_download = 0
+        Save_Settings()
+        Select_Checked_Menus()
+    End Sub
+    Private Sub DownloadCustomToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DownloadCustomToolStripMenuItem.Click
+        myset_disc_download = 1
+        Save_Settings()
+        Select_Checked_Menus()
+    End Sub
+    Private Sub DownloadNormalQualityToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DownloadNormalQualityToolStripMenuItem.Click
+        myset_full_download = 0
+        Save_Settings()
+        Select_Checked_Menus()
+    End Sub
+    Private Sub DownloadHighQualityToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DownloadHighQualityToolStripMenuItem.Click
+        myset_full_download = 1
+        Save_Settings()
+        Select_Checked_Menus()
+    End Sub
+
+    'Menu Change Cover Folders (each Set_*_Covers_Location saves the settings)
+    Private Sub FlatCoversToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FlatCoversToolStripMenuItem.Click
+        Set_Flat_Covers_Location()
+        Select_Checked_Menus()
+    End Sub
+    Private Sub DCoversToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DCoversToolStripMenuItem.Click
+        Set_3d_Covers_Location()
+        Select_Checked_Menus()
+    End Sub
+    Private Sub DiscCoversToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DiscCoversToolStripMenuItem.Click
+        Set_Disc_Covers_Location()
+        Select_Checked_Menus()
+    End Sub
+    Private Sub FullCoversToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FullCoversToolStripMenuItem1.Click
+        Set_Full_Covers_Location()
+        Select_Checked_Menus()
+    End Sub
+
+    'Menu Change Titles Language (the code goes into the titles.txt download address)
+    Private Sub EnglishToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EnglishToolStripMenuItem1.Click
+        myset_titles_language = "EN"
+        Save_Settings()
+        Select_Checked_Menus()
+    End Sub
+    Private Sub SpanishToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SpanishToolStripMenuItem1.Click
+        myset_titles_language = "ES"
+        Save_Settings()
+        Select_Checked_Menus()
+    End Sub
+    Private Sub DutchToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DutchToolStripMenuItem1.Click
+        myset_titles_language = "NL"
+        Save_Settings()
+        Select_Checked_Menus()
+    End Sub
+    Private Sub FrenchToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FrenchToolStripMenuItem1.Click
+        myset_titles_language = "FR"
+        Save_Settings()
+        Select_Checked_Menus()
+    End Sub
+    Private Sub PortugueseToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PortugueseToolStripMenuItem1.Click
+        myset_titles_language = "PT"
+        Save_Settings()
+        Select_Checked_Menus()
+    End Sub
+    Private Sub ItalianToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ItalianToolStripMenuItem1.Click
+        myset_titles_language = "IT"
+        Save_Settings()
+        Select_Checked_Menus()
+    End Sub
+    Private Sub GermanToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GermanToolStripMenuItem1.Click
+        myset_titles_language = "DE"
+        Save_Settings()
+        Select_Checked_Menus()
+    End Sub
+    Private Sub KoreanToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KoreanToolStripMenuItem1.Click
+        myset_titles_language = "KO"
+        Save_Settings()
+        Select_Checked_Menus()
+    End Sub
+    Private Sub JapaneseToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles JapaneseToolStripMenuItem1.Click
+        myset_titles_language = "JA"
+        Save_Settings()
+        Select_Checked_Menus()
     End Sub
 
 #Region "ToolStripMenuItems3_BG"
+
+    'Menu export all/selected games
+    Private Sub AllToCsvToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AllToCsvToolStripMenuItem.Click
+        If MyTabControl1.SelectedIndex > 1 Then MsgBox(langconst60, vbInformation, langConst02) : Exit Sub
+        Export_Games_To_Csv(0)
+    End Sub
+    Private Sub SelectedToCsvToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SelectedToCsvToolStripMenuItem.Click
+        If MyTabControl1.SelectedIndex > 1 Then MsgBox(langconst60, vbInformation, langConst02) : Exit Sub
+        Export_Games_To_Csv(1)
+    End Sub
 
     'Menu export selected/all missing covers 
     Private Sub AllMissingCoversToCsvToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AllMissingCoversToCsvToolStripMenuItem.Click

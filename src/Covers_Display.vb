@@ -1,0 +1,3 @@
+Public Class Covers_Display
+
+End Class

@@ -1,0 +1,271 @@
+''' <summary>
+''' A MenuStrip painted with the colours of an AppearanceControl. Its drop-downs take the same
+''' renderer.
+''' </summary>
+Public Class CustomizableMenuStrip
+    Inherits MenuStrip
+
+    Private _Appearance As AppearanceControl
+
+    Public Property Appearance() As AppearanceControl
+        Get
+            Return _Appearance
+        End Get
+        Set(ByVal value As AppearanceControl)
+            _Appearance = value
+            Me.Renderer = value.Renderer
+        End Set
+    End Property
+
+End Class
+
+''' <summary>
+''' The colours of a CustomizableMenuStrip, in groups as the themes name them. Renderer paints
+''' with a colour table that reads these values each time it paints, so colours set after the
+''' form is built show at the next repaint. A colour never set keeps the standard one.
+''' </summary>
+Public Class AppearanceControl
+    Inherits System.ComponentModel.Component
+
+    Public Enum enumPresetStyles
+        Custom
+    End Enum
+
+    Public Property Preset As enumPresetStyles = enumPresetStyles.Custom
+    Public ReadOnly Property ButtonAppearance As New ButtonColors
+    Public ReadOnly Property GripAppearance As New GripColors
+    Public ReadOnly Property ImageMarginAppearance As New ImageMarginColors
+    Public ReadOnly Property MenuItemAppearance As New MenuItemColors
+    Public ReadOnly Property MenuStripAppearance As New MenuStripColors
+    Public ReadOnly Property SeparatorAppearance As New SeparatorColors
+    Public ReadOnly Property ToolStripAppearance As New ToolStripColors
+    Public ReadOnly Property Renderer As ToolStripProfessionalRenderer
+
+    Public Sub New()
+        Renderer = New AppearanceRenderer(New AppearanceColorTable(Me))
+    End Sub
+
+    Public Class ButtonColors
+        Public ReadOnly Property SelectedAppearance As New ButtonStateColors
+        Public ReadOnly Property CheckedAppearance As New ButtonStateColors
+        Public ReadOnly Property PressedAppearance As New ButtonStateColors
+    End Class
+
+    Public Class ButtonStateColors
+        Public Property Border As Color
+        Public Property BorderHighlight As Color
+        Public Property Background As Color
+        Public Property PressedBackground As Color
+        Public Property SelectedBackground As Color
+        Public Property Highlight As Color
+    End Class
+
+    Public Class GripColors
+        Public Property Light As Color
+    End Class
+
+    Public Class ImageMarginColors
+        Public ReadOnly Property Normal As New GradientColors
+    End Class
+
+    Public Class GradientColors
+        Public Property GradientBegin As Color
+        Public Property GradientMiddle As Color
+        Public Property GradientEnd As Color
+    End Class
+
+    Public Class MenuItemColors
+        Public Property Border As Color
+        Public Property Selected As Color
+        Public Property PressedGradientBegin As Color
+        Public Property PressedGradientMiddle As Color
+        Public Property PressedGradientEnd As Color
+        Public Property SelectedGradientBegin As Color
+        Public Property SelectedGradientEnd As Color
+    End Class
+
+    Public Class MenuStripColors
+        Public Property Border As Color
+    End Class
+
+    Public Class SeparatorColors
+        Public Property Dark As Color
+    End Class
+
+    Public Class ToolStripColors
+        Public Property DropDownBackground As Color
+    End Class
+
+    ' Fills a menu strip with its BackColor, which the themes set; the rest is the professional look.
+    Private Class AppearanceRenderer
+        Inherits ToolStripProfessionalRenderer
+
+        Public Sub New(ByVal table As ProfessionalColorTable)
+            MyBase.New(table)
+        End Sub
+
+        Protected Overrides Sub OnRenderToolStripBackground(ByVal e As ToolStripRenderEventArgs)
+            If TypeOf e.ToolStrip Is MenuStrip Then
+                Using b As New SolidBrush(e.BackColor)
+                    e.Graphics.FillRectangle(b, e.AffectedBounds)
+                End Using
+            Else
+                MyBase.OnRenderToolStripBackground(e)
+            End If
+        End Sub
+    End Class
+
+    Private Class AppearanceColorTable
+        Inherits ProfessionalColorTable
+
+        Private a As AppearanceControl
+
+        Public Sub New(ByVal owner As AppearanceControl)
+            a = owner
+        End Sub
+
+        Private Shared Function Pick(ByVal c As Color, ByVal standard As Color) As Color
+            If c.IsEmpty Then Return standard
+            Return c
+        End Function
+
+        Public Overrides ReadOnly Property ButtonSelectedBorder() As Color
+            Get
+                Return Pick(a.ButtonAppearance.SelectedAppearance.Border, MyBase.ButtonSelectedBorder)
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property ButtonSelectedHighlightBorder() As Color
+            Get
+                Return Pick(a.ButtonAppearance.SelectedAppearance.BorderHighlight, MyBase.ButtonSelectedHighlightBorder)
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property ButtonPressedBorder() As Color
+            Get
+                Return Pick(a.ButtonAppearance.PressedAppearance.Border, MyBase.ButtonPressedBorder)
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property ButtonPressedHighlightBorder() As Color
+            Get
+                Return Pick(a.ButtonAppearance.PressedAppearance.BorderHighlight, MyBase.ButtonPressedHighlightBorder)
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property ButtonCheckedHighlight() As Color
+            Get
+                Return Pick(a.ButtonAppearance.CheckedAppearance.Highlight, MyBase.ButtonCheckedHighlight)
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property ButtonCheckedHighlightBorder() As Color
+            Get
+                Return Pick(a.ButtonAppearance.CheckedAppearance.BorderHighlight, MyBase.ButtonCheckedHighlightBorder)
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property CheckBackground() As Color
+            Get
+                Return Pick(a.ButtonAppearance.CheckedAppearance.Background, MyBase.CheckBackground)
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property CheckPressedBackground() As Color
+            Get
+                Return Pick(a.ButtonAppearance.CheckedAppearance.PressedBackground, MyBase.CheckPressedBackground)
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property CheckSelectedBackground() As Color
+            Get
+                Return Pick(a.ButtonAppearance.CheckedAppearance.SelectedBackground, MyBase.CheckSelectedBackground)
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property GripLight() As Color
+            Get
+                Return Pick(a.GripAppearance.Light, MyBase.GripLight)
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property ImageMarginGradientBegin() As Color
+            Get
+                Return Pick(a.ImageMarginAppearance.Normal.GradientBegin, MyBase.ImageMarginGradientBegin)
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property ImageMarginGradientMiddle() As Color
+            Get
+                Return Pick(a.ImageMarginAppearance.Normal.GradientMiddle, MyBase.ImageMarginGradientMiddle)
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property ImageMarginGradientEnd() As Color
+            Get
+                Return Pick(a.ImageMarginAppearance.Normal.GradientEnd, MyBase.ImageMarginGradientEnd)
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property MenuItemBorder() As Color
+            Get
+                Return Pick(a.MenuItemAppearance.Border, MyBase.MenuItemBorder)
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property MenuItemSelected() As Color
+            Get
+                Return Pick(a.MenuItemAppearance.Selected, MyBase.MenuItemSelected)
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property MenuItemPressedGradientBegin() As Color
+            Get
+                Return Pick(a.MenuItemAppearance.PressedGradientBegin, MyBase.MenuItemPressedGradientBegin)
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property MenuItemPressedGradientMiddle() As Color
+            Get
+                Return Pick(a.MenuItemAppearance.PressedGradientMiddle, MyBase.MenuItemPressedGradientMiddle)
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property MenuItemPressedGradientEnd() As Color
+            Get
+                Return Pick(a.MenuItemAppearance.PressedGradientEnd, MyBase.MenuItemPressedGradientEnd)
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property MenuItemSelectedGradientBegin() As Color
+            Get
+                Return Pick(a.MenuItemAppearance.SelectedGradientBegin, MyBase.MenuItemSelectedGradientBegin)
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property MenuItemSelectedGradientEnd() As Color
+            Get
+                Return Pick(a.MenuItemAppearance.SelectedGradientEnd, MyBase.MenuItemSelectedGradientEnd)
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property MenuBorder() As Color
+            Get
+                Return Pick(a.MenuStripAppearance.Border, MyBase.MenuBorder)
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property SeparatorDark() As Color
+            Get
+                Return Pick(a.SeparatorAppearance.Dark, MyBase.SeparatorDark)
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property ToolStripDropDownBackground() As Color
+            Get
+                Return Pick(a.ToolStripAppearance.DropDownBackground, MyBase.ToolStripDropDownBackground)
+            End Get
+        End Property
+    End Class
+
+End Class

@@ -1,0 +1,20 @@
+#!/bin/bash
+# Builds the program, its stand-ins and the tests, then runs the tests under Mono and Xvfb.
+set -e
+cd "$(dirname "$0")/.."
+dotnet build tests/WiiGameManager.Tests.vbproj -nologo -v q
+out=tests/bin/Debug/net48
+chmod +x $out/wbfs_file.exe $out/fat32format.exe $out/cmd $out/unzip.exe
+# the wiitdb.com stand-in, reached through http_proxy; the tests put its files in WIITDB_ROOT
+export WIITDB_ROOT=$PWD/$out/wiitdb_root PORT=${PORT:-18080}
+mkdir -p "$WIITDB_ROOT"
+mono stubs/wiitdb/bin/Debug/net48/wiitdb.exe $PORT "$WIITDB_ROOT" &
+server=$!
+trap 'kill $server' EXIT
+cd $out
+export MONO_IOMAP=all http_proxy=http://127.0.0.1:$PORT/ LD_LIBRARY_PATH=.
+set +e
+xvfb-run -a -s "-screen 0 1024x768x24" mono xunit.console.exe WiiGameManager.Tests.dll -parallel none -noshadow -xml results.xml
+rc=$?
+python3 -c "import xml.etree.ElementTree as E;a=E.parse('results.xml').getroot().find('assembly');print(a.get('passed'),'passed,',a.get('failed'),'failed')" || true
+exit $rc
