@@ -23,7 +23,7 @@ Public Class CPrintReportString
         Portrait
     End Enum
 
-    ' The value is added to the page's standard margin, in hundredths of an inch.
+    ' The value is added to the standard margin of one inch, in hundredths of an inch.
     Public Enum MarginExtender
         None = 0
         FiveOneHunderdthsInch = 5
@@ -95,8 +95,7 @@ Public Class CPrintReportString
             doc = New PrintDocument
             doc.DocumentName = options.Title
             doc.DefaultPageSettings.Landscape = (options.Portrait <> PrintOrientation.Portrait)
-            Dim m As Margins = doc.DefaultPageSettings.Margins
-            doc.DefaultPageSettings.Margins = New Margins(m.Left + options.LeftMarginExtender, m.Right + options.RightMarginExtender, m.Top + options.TopMarginExtender, m.Bottom + options.BottomMarginExtender)
+            doc.DefaultPageSettings.Margins = New Margins(100 + options.LeftMarginExtender, 100 + options.RightMarginExtender, 100 + options.TopMarginExtender, 100 + options.BottomMarginExtender)
             Dim dlg As New PrintPreviewDialog
             dlg.Document = doc
             dlg.ClientSize = New Size(800, 600)
@@ -138,23 +137,31 @@ Public Class CPrintReportString
                 End Using
             End If
             Dim lineHeight As Single = textFont.GetHeight(g)
+            ' Ruled lines sit in the middle of a gap of a quarter line.
+            Dim gap As Single = lineHeight / 4
             Dim y As Single = area.Top
             Using titleFont As New Font(textFont, FontStyle.Bold)
                 g.DrawString(options.Title, titleFont, Brushes.Black, area.Left, y, fmt)
                 y += titleFont.GetHeight(g) * 1.5F
             End Using
             Dim top As Single = y
+            y += gap / 2
             g.DrawString(options.ColHdr1, textFont, Brushes.Black, area.Left, y, fmt)
-            y += lineHeight
+            y += lineHeight + gap / 2
             g.DrawLine(Pens.Black, area.Left, y, area.Right, y)
-            Do While nextRow < rows.Count AndAlso y + rows(nextRow).Length * lineHeight <= area.Bottom
+            y += gap / 2
+            Do While nextRow < rows.Count AndAlso y + rows(nextRow).Length * lineHeight + gap <= area.Bottom
                 For Each line As String In rows(nextRow)
                     g.DrawString(line, textFont, Brushes.Black, area.Left, y, fmt)
                     y += lineHeight
                 Next
                 nextRow += 1
-                If separators And nextRow < rows.Count Then g.DrawLine(Pens.Gray, area.Left, y, area.Right, y)
+                If separators And nextRow < rows.Count Then
+                    g.DrawLine(Pens.Gray, area.Left, y + gap / 2, area.Right, y + gap / 2)
+                    y += gap
+                End If
             Loop
+            y += gap / 2
             If options.Boxed Then g.DrawRectangle(Pens.Black, area.Left, top, area.Width, y - top)
             e.HasMorePages = (nextRow < rows.Count)
         End Sub

@@ -171,27 +171,28 @@ Partial Public Class CustomThemeCreator
             frmMain.ThemeToolStripMenuItem.DropDownItems.Add(mnu)
             System.IO.Directory.CreateDirectory(thmDir)
         End If
-        Dim a As AppearanceControl = TestMenuAppearance
+        ' The menu colours are taken as the sample paints them (a colour never set paints the standard one).
+        Dim t As ProfessionalColorTable = TestMenuAppearance.Renderer.ColorTable
         Dim w As New System.IO.StreamWriter(thmDir & "themeinfo.txt")
-        w.WriteLine("btnchkborder=" & Theme_Color(a.ButtonAppearance.SelectedAppearance.Border))
-        w.WriteLine("btnchkbackground=" & Theme_Color(a.ButtonAppearance.CheckedAppearance.Background))
-        w.WriteLine("btnchkprsbackground=" & Theme_Color(a.ButtonAppearance.CheckedAppearance.PressedBackground))
-        w.WriteLine("btnchkselbackground=" & Theme_Color(a.ButtonAppearance.CheckedAppearance.SelectedBackground))
-        w.WriteLine("chkgradbegin=" & Theme_Color(a.ImageMarginAppearance.Normal.GradientBegin))
-        w.WriteLine("chkgradend=" & Theme_Color(a.ImageMarginAppearance.Normal.GradientEnd))
-        w.WriteLine("chkgradmid=" & Theme_Color(a.ImageMarginAppearance.Normal.GradientMiddle))
+        w.WriteLine("btnchkborder=" & Theme_Color(t.ButtonSelectedBorder))
+        w.WriteLine("btnchkbackground=" & Theme_Color(t.CheckBackground))
+        w.WriteLine("btnchkprsbackground=" & Theme_Color(t.CheckPressedBackground))
+        w.WriteLine("btnchkselbackground=" & Theme_Color(t.CheckSelectedBackground))
+        w.WriteLine("chkgradbegin=" & Theme_Color(t.ImageMarginGradientBegin))
+        w.WriteLine("chkgradend=" & Theme_Color(t.ImageMarginGradientEnd))
+        w.WriteLine("chkgradmid=" & Theme_Color(t.ImageMarginGradientMiddle))
         w.WriteLine("mnubackground=" & Theme_Color(TestMenu.BackColor))
         w.WriteLine("mnuforeground=" & Theme_Color(TestMenu.ForeColor))
-        w.WriteLine("mnuitemborder=" & Theme_Color(a.MenuItemAppearance.Border))
-        w.WriteLine("mnuitemselborder=" & Theme_Color(a.MenuStripAppearance.Border))
-        w.WriteLine("mnuitemprsgradbegin=" & Theme_Color(a.MenuItemAppearance.PressedGradientBegin))
-        w.WriteLine("mnuitemprsgradend=" & Theme_Color(a.MenuItemAppearance.PressedGradientEnd))
-        w.WriteLine("mnuitemprsgradmiddle=" & Theme_Color(a.MenuItemAppearance.PressedGradientMiddle))
-        w.WriteLine("mnuitemselgradbegin=" & Theme_Color(a.MenuItemAppearance.SelectedGradientBegin))
-        w.WriteLine("mnuitemselgradend=" & Theme_Color(a.MenuItemAppearance.SelectedGradientEnd))
-        w.WriteLine("drdownbackground=" & Theme_Color(a.ToolStripAppearance.DropDownBackground))
-        w.WriteLine("drdownseperator=" & Theme_Color(a.SeparatorAppearance.Dark))
-        w.WriteLine("drdownhighlight=" & Theme_Color(a.MenuItemAppearance.Selected))
+        w.WriteLine("mnuitemborder=" & Theme_Color(t.MenuItemBorder))
+        w.WriteLine("mnuitemselborder=" & Theme_Color(t.MenuBorder))
+        w.WriteLine("mnuitemprsgradbegin=" & Theme_Color(t.MenuItemPressedGradientBegin))
+        w.WriteLine("mnuitemprsgradend=" & Theme_Color(t.MenuItemPressedGradientEnd))
+        w.WriteLine("mnuitemprsgradmiddle=" & Theme_Color(t.MenuItemPressedGradientMiddle))
+        w.WriteLine("mnuitemselgradbegin=" & Theme_Color(t.MenuItemSelectedGradientBegin))
+        w.WriteLine("mnuitemselgradend=" & Theme_Color(t.MenuItemSelectedGradientEnd))
+        w.WriteLine("drdownbackground=" & Theme_Color(t.ToolStripDropDownBackground))
+        w.WriteLine("drdownseperator=" & Theme_Color(t.SeparatorDark))
+        w.WriteLine("drdownhighlight=" & Theme_Color(t.MenuItemSelected))
         w.WriteLine("tabselbackground=" & Theme_Color(MyTabControl1.HeaderSelectedBackColor))
         w.WriteLine("tabunselbackground=" & Theme_Color(MyTabControl1.HeaderBackColor))
         w.WriteLine("tabselforeground=" & Theme_Color(MyTabControl1.HeaderSelectedForeColor))
@@ -218,8 +219,8 @@ Partial Public Class CustomThemeCreator
     Private Function Theme_Image(ByVal src As String, ByVal thmDir As String, ByVal baseName As String) As String
         If src = Nothing Then Return "false"
         Dim fName As String = baseName & LCase(System.IO.Path.GetExtension(src))
-        ' An imported theme saved under its own name already has the file in place.
-        If LCase(src) <> LCase(thmDir & fName) Then System.IO.File.Copy(src, thmDir & fName, True)
+        ' Read whole before writing, so saving an imported theme over itself keeps its files.
+        System.IO.File.WriteAllBytes(thmDir & fName, System.IO.File.ReadAllBytes(src))
         Return fName
     End Function
 

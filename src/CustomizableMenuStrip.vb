@@ -17,6 +17,28 @@ Public Class CustomizableMenuStrip
         End Set
     End Property
 
+    Protected Overrides Sub OnItemAdded(ByVal e As ToolStripItemEventArgs)
+        MyBase.OnItemAdded(e)
+        If TypeOf e.Item Is ToolStripDropDownItem Then
+            AddHandler CType(e.Item, ToolStripDropDownItem).DropDownOpening, AddressOf Item_DropDownOpening
+        End If
+    End Sub
+
+    ' A drop-down and those below it take the strip's renderer as it opens (Mono does not pass
+    ' the renderer on by itself).
+    Private Sub Item_DropDownOpening(ByVal sender As Object, ByVal e As EventArgs)
+        SetDropDownRenderer(CType(sender, ToolStripDropDownItem))
+    End Sub
+
+    Private Sub SetDropDownRenderer(ByVal item As ToolStripDropDownItem)
+        item.DropDown.Renderer = Me.Renderer
+        For Each child As ToolStripItem In item.DropDownItems
+            If TypeOf child Is ToolStripDropDownItem AndAlso CType(child, ToolStripDropDownItem).HasDropDownItems Then
+                SetDropDownRenderer(CType(child, ToolStripDropDownItem))
+            End If
+        Next
+    End Sub
+
 End Class
 
 ''' <summary>
@@ -96,7 +118,9 @@ Public Class AppearanceControl
         Public Property DropDownBackground As Color
     End Class
 
-    ' Fills a menu strip with its BackColor, which the themes set; the rest is the professional look.
+    ' Paints the menu parts with the colour table in the same way on every platform: the strip
+    ' with its BackColor, which the themes set, and its drop-downs, items, checks, separators and
+    ' image margin with the table's colours.
     Private Class AppearanceRenderer
         Inherits ToolStripProfessionalRenderer
 
@@ -104,13 +128,91 @@ Public Class AppearanceControl
             MyBase.New(table)
         End Sub
 
+        Private Shared Sub FillGradient(ByVal g As Graphics, ByVal r As Rectangle, ByVal mode As Drawing2D.LinearGradientMode, ByVal ParamArray colors() As Color)
+            If r.Width < 1 Or r.Height < 1 Then Return
+            Using b As New Drawing2D.LinearGradientBrush(r, colors(0), colors(colors.Length - 1), mode)
+                Dim blend As New Drawing2D.ColorBlend(colors.Length)
+                blend.Colors = colors
+                For i As Integer = 0 To colors.Length - 1
+                    blend.Positions(i) = CSng(i / (colors.Length - 1))
+                Next
+                b.InterpolationColors = blend
+                g.FillRectangle(b, r)
+            End Using
+        End Sub
+
+        Private Shared Sub Fill(ByVal g As Graphics, ByVal c As Color, ByVal r As Rectangle)
+            Using b As New SolidBrush(c)
+                g.FillRectangle(b, r)
+            End Using
+        End Sub
+
+        Private Shared Sub DrawBorder(ByVal g As Graphics, ByVal c As Color, ByVal r As Rectangle)
+            Using p As New Pen(c)
+                g.DrawRectangle(p, r)
+            End Using
+        End Sub
+
         Protected Overrides Sub OnRenderToolStripBackground(ByVal e As ToolStripRenderEventArgs)
-            If TypeOf e.ToolStrip Is MenuStrip Then
-                Using b As New SolidBrush(e.BackColor)
-                    e.Graphics.FillRectangle(b, e.AffectedBounds)
-                End Using
+            If TypeOf e.ToolStrip Is ToolStripDropDown Then
+                Fill(e.Graphics, ColorTable.ToolStripDropDownBackground, e.AffectedBounds)
+            ElseIf TypeOf e.ToolStrip Is MenuStrip Then
+                Fill(e.Graphics, e.BackColor, e.AffectedBounds)
             Else
                 MyBase.OnRenderToolStripBackground(e)
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRenderToolStripBorder(ByVal e As ToolStripRenderEventArgs)
+            If TypeOf e.ToolStrip Is ToolStripDropDown Then
+                DrawBorder(e.Graphics, ColorTable.MenuBorder, New Rectangle(0, 0, e.ToolStrip.Width - 1, e.ToolStrip.Height - 1))
+            ElseIf Not TypeOf e.ToolStrip Is MenuStrip Then
+                MyBase.OnRenderToolStripBorder(e)
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRenderImageMargin(ByVal e As ToolStripRenderEventArgs)
+            FillGradient(e.Graphics, e.AffectedBounds, Drawing2D.LinearGradientMode.Horizontal, ColorTable.ImageMarginGradientBegin, ColorTable.ImageMarginGradientMiddle, ColorTable.ImageMarginGradientEnd)
+        End Sub
+
+        Protected Overrides Sub OnRenderMenuItemBackground(ByVal e As ToolStripItemRenderEventArgs)
+            If Not (e.Item.Selected Or e.Item.Pressed) Then Return
+            If e.Item.IsOnDropDown Then
+                Dim r As New Rectangle(2, 0, e.Item.Width - 4, e.Item.Height - 1)
+                Fill(e.Graphics, ColorTable.MenuItemSelected, r)
+                DrawBorder(e.Graphics, ColorTable.MenuItemBorder, r)
+            ElseIf e.Item.Pressed Then
+                Dim r As New Rectangle(0, 0, e.Item.Width - 1, e.Item.Height - 1)
+                FillGradient(e.Graphics, r, Drawing2D.LinearGradientMode.Vertical, ColorTable.MenuItemPressedGradientBegin, ColorTable.MenuItemPressedGradientMiddle, ColorTable.MenuItemPressedGradientEnd)
+                DrawBorder(e.Graphics, ColorTable.MenuBorder, r)
+            Else
+                Dim r As New Rectangle(0, 0, e.Item.Width - 1, e.Item.Height - 1)
+                FillGradient(e.Graphics, r, Drawing2D.LinearGradientMode.Vertical, ColorTable.MenuItemSelectedGradientBegin, ColorTable.MenuItemSelectedGradientEnd)
+                DrawBorder(e.Graphics, ColorTable.MenuItemBorder, r)
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRenderItemCheck(ByVal e As ToolStripItemImageRenderEventArgs)
+            Dim r As Rectangle = Rectangle.Inflate(e.ImageRectangle, 1, 1)
+            Dim back As Color = ColorTable.CheckBackground
+            If e.Item.Pressed Then
+                back = ColorTable.CheckPressedBackground
+            ElseIf e.Item.Selected Then
+                back = ColorTable.CheckSelectedBackground
+            End If
+            Fill(e.Graphics, back, r)
+            DrawBorder(e.Graphics, ColorTable.ButtonSelectedBorder, r)
+            ControlPaint.DrawMenuGlyph(e.Graphics, e.ImageRectangle, MenuGlyph.Checkmark, e.Item.ForeColor, Color.Transparent)
+        End Sub
+
+        Protected Overrides Sub OnRenderSeparator(ByVal e As ToolStripSeparatorRenderEventArgs)
+            If e.Item.IsOnDropDown Then
+                Dim y As Integer = e.Item.Height \ 2
+                Using p As New Pen(ColorTable.SeparatorDark)
+                    e.Graphics.DrawLine(p, e.Item.ContentRectangle.Left, y, e.Item.Width - 2, y)
+                End Using
+            Else
+                MyBase.OnRenderSeparator(e)
             End If
         End Sub
     End Class

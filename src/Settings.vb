@@ -21,7 +21,7 @@ Module Settings
     Public myset_3d_location As String = Handle_Backslash(Application.StartupPath, 1) & "images\3d\"
     Public myset_disc_location As String = Handle_Backslash(Application.StartupPath, 1) & "images\disc\"
     Public myset_full_location As String = Handle_Backslash(Application.StartupPath, 1) & "images\full\"
-    Public myset_theme As String = "default"
+    Public myset_theme As String = "Default"
     Public myset_titles_language As String = "EN"
     Public myset_cover_display As String = "none"
     Public myset_disc_download As Integer = 0

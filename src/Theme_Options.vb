@@ -303,14 +303,12 @@ Module Theme_Options
 
     ''' <summary>
     ''' This writes the four Default images and themeinfo.txt from embedded resources into
-    ''' themes\default. Any exception inside the loops is caught and reported as False.
+    ''' themes\Default. Any exception inside the loops is caught and reported as False.
     ''' </summary>
     Private Function Extract_Default_Theme()
         Dim asm As [Assembly]
         Dim name As String = "Default_bg.png"
-        ' This builds "themes\default" in lower case while Set_Theme checks "themes\Default". On
-        ' Windows both name the same folder because path lookup ignores case.
-        Dim path As String = Handle_Backslash(Application.StartupPath, 1) & "themes\default\Default_bg.png"
+        Dim path As String = Handle_Backslash(Application.StartupPath, 1) & "themes\Default\Default_bg.png"
 
 
         ' Any of the four images already being present makes the whole extraction report failure.
@@ -352,7 +350,7 @@ Module Theme_Options
             Next
 
             name = "Default_loc.png"
-            path = Handle_Backslash(Application.StartupPath, 1) & "themes\default\Default_loc.png"
+            path = Handle_Backslash(Application.StartupPath, 1) & "themes\Default\Default_loc.png"
             If File.Exists(path) Then
                 Return False
             End If
@@ -379,7 +377,7 @@ Module Theme_Options
             Next
 
             name = "Default_mnu.png"
-            path = Handle_Backslash(Application.StartupPath, 1) & "themes\default\Default_mnu.png"
+            path = Handle_Backslash(Application.StartupPath, 1) & "themes\Default\Default_mnu.png"
             If File.Exists(path) Then
                 Return False
             End If
@@ -406,7 +404,7 @@ Module Theme_Options
             Next
 
             name = "Default_tot.png"
-            path = Handle_Backslash(Application.StartupPath, 1) & "themes\default\Default_tot.png"
+            path = Handle_Backslash(Application.StartupPath, 1) & "themes\Default\Default_tot.png"
             If File.Exists(path) Then
                 Return False
             End If
@@ -435,7 +433,7 @@ Module Theme_Options
             ' Unlike the images, themeinfo.txt has no existence check, so FileMode.Create
             ' overwrites any copy already there.
             name = "themeinfo.txt"
-            path = Handle_Backslash(Application.StartupPath, 1) & "themes\default\themeinfo.txt"
+            path = Handle_Backslash(Application.StartupPath, 1) & "themes\Default\themeinfo.txt"
             For Each resourceName As String In asm.GetManifestResourceNames()
 
                 If (resourceName.ToLower.IndexOf(name.ToLower) <> -1) Then

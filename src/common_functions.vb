@@ -347,7 +347,7 @@ NextItem:
         frmMain.MyTabControl1.BackColor = Color.Transparent
 
         If myset_theme = "" Then
-            myset_theme = "default"
+            myset_theme = "Default"
         End If
         If myset_titles_language = "" Then
             myset_titles_language = "EN"

@@ -78,13 +78,14 @@ Partial Class mmsgbox
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(420, 119)
-        Me.ControlBox = False
         Me.Controls.Add(Me.Button4)
         Me.Controls.Add(Me.Button3)
         Me.Controls.Add(Me.Button2)
         Me.Controls.Add(Me.Button1)
         Me.Controls.Add(Me.Label1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        'ControlBox after FormBorderStyle: in the other order Mono loses the caption height
+        Me.ControlBox = False
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "mmsgbox"
