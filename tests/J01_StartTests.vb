@@ -22,13 +22,14 @@ Public Class J01_StartTests
                    Main.Width = 900
                    Ui.Answer("OK")
                    Main.Close()
-                   Assert.False(Main.IsDisposed)
+                   Assert.False(Main.IsDisposed, "close refused")
                    Assert.Equal("end", Main.TimeToGo)
                    Assert.Contains("900", File.ReadAllText(Path.Combine(AppDir, "settings.ini")))
                    Main.lv2.Items.Clear()
                    Main.TimeToGo = Nothing
-                   Main.Close()
-                   Assert.True(Main.IsDisposed)
+                   Dim form As Wii_Game_Manager.frmMain = Main
+                   form.Close()
+                   Assert.True(WaitFor(Function() form.IsDisposed, 5), "closes once the queue is empty")
                End Sub)
     End Sub
 
