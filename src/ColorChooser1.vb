@@ -1,14 +1,18 @@
 ''' <summary>
 ''' Picks a colour by its red, green and blue parts, with a preview. Color holds the colour shown
-''' at the start and, after OK, the one picked.
+''' at the start, the one picked after OK, and the start colour again after Cancel.
 ''' </summary>
 Public Class ColorChooser1
 
+    Private startColor As Color
+
     Public Property Color() As Color
         Get
+            If Me.DialogResult = Windows.Forms.DialogResult.Cancel Then Return startColor
             Return pnlPreview.BackColor
         End Get
         Set(ByVal value As Color)
+            startColor = value
             nudRed.Value = value.R
             nudGreen.Value = value.G
             nudBlue.Value = value.B

@@ -198,8 +198,8 @@ Partial Public Class frmMain
         End If
         Dim dupliflag As Integer = 0
         For Each item As ListViewItem In sourcenewlv.SelectedItems
-            ' Move takes the source folder from column 5, where copy uses column 6.
-            Dim srcinfo As String = Handle_Backslash(item.SubItems(5).Text, 1)
+            ' Move takes the source folder from column 6 (the folder), as copy does.
+            Dim srcinfo As String = Handle_Backslash(item.SubItems(6).Text, 1)
             Dim itmname As String = Nothing
             Dim srcinfo2 As String = Handle_Backslash(fbd3.SelectedPath, 1)
             If srcinfo = srcinfo2 Then
@@ -255,7 +255,7 @@ Partial Public Class frmMain
         End If
         Dim dupliflag As Integer = 0
         For Each item As ListViewItem In sourcenewlv.SelectedItems
-            Dim srcinfo As String = Handle_Backslash(item.SubItems(5).Text, 1)
+            Dim srcinfo As String = Handle_Backslash(item.SubItems(6).Text, 1)
             Dim itmname As String = Nothing
             ' This uses the same folder naming and trailing-underscore trim as the
             ' copy-with-subfolders handler.

@@ -1542,6 +1542,7 @@ Partial Class frmMain
         Me.ss1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripStatusLabel3, Me.ToolStripStatusLabel1, Me.ToolStripStatusLabel5, Me.ToolStripStatusLabel4, Me.ToolStripStatusLabel2, Me.ToolStripStatusLabel6, Me.ToolStripStatusLabel12, Me.ToolStripStatusLabel13, Me.ToolStripStatusLabel14, Me.ToolStripStatusLabel15, Me.ToolStripStatusLabel16, Me.ToolStripStatusLabel17})
         Me.ss1.Location = New System.Drawing.Point(0, 540)
         Me.ss1.Name = "ss1"
+        Me.ss1.SizingGrip = False
         Me.ss1.Size = New System.Drawing.Size(794, 22)
         '
         'ToolStripStatusLabel3
@@ -1609,6 +1610,7 @@ Partial Class frmMain
         '
         Me.StatusStrip2.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripStatusLabel7, Me.ToolStripStatusLabel8, Me.ToolStripStatusLabel9, Me.ToolStripStatusLabel10})
         Me.StatusStrip2.Name = "StatusStrip2"
+        Me.StatusStrip2.SizingGrip = False
         Me.StatusStrip2.Size = New System.Drawing.Size(582, 22)
         '
         'ToolStripStatusLabel7
@@ -1636,6 +1638,7 @@ Partial Class frmMain
         '
         Me.StatusStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tspb1})
         Me.StatusStrip1.Name = "StatusStrip1"
+        Me.StatusStrip1.SizingGrip = False
         Me.StatusStrip1.Size = New System.Drawing.Size(582, 22)
         '
         'tspb1
