@@ -1215,6 +1215,8 @@ SkipAllFull:
     ''' "C:\themes\Dark\".
     ''' </summary>
     Public Function GetDirFromPath(ByVal filePath As String) As String
+        ' Mono's file dialogs give "/" paths; the callers split at "\" (MONO_IOMAP reads either).
+        filePath = filePath.Replace("/", "\")
         Return Left(filePath, InStrRev(filePath, "\"))
     End Function
 

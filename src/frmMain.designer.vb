@@ -1387,6 +1387,7 @@ Partial Class frmMain
         '
         'ColumnHeader16
         '
+        Me.ColumnHeader16.Tag = "Date"
         Me.ColumnHeader16.Text = "Time"
         Me.ColumnHeader16.Width = 120
         '
@@ -1535,7 +1536,6 @@ Partial Class frmMain
         '
         Me.ColumnHeader41.Text = "Extra"
         Me.ColumnHeader41.Width = 40
-        Me.lv2.ContextMenuStrip = Me.cmsProc
         '
         'ss1
         '

@@ -3,6 +3,7 @@ Public Class J01_StartTests
     <Fact>
     Public Sub Start_creates_its_files_and_close_is_refused_while_queue_has_rows()
         Ui.Run(Sub()
+                   Wii_Game_Manager.My.MyProject.Forms.frmMain = Nothing
                    For Each f As String In {"settings.ini"}
                        File.Delete(Path.Combine(AppDir, f))
                    Next

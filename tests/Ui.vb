@@ -1,6 +1,8 @@
 Imports System.Runtime.ExceptionServices
 Imports System.Threading
 
+<Assembly: TestCollectionOrderer("WiiGameManager.Tests.ByClassName", "WiiGameManager.Tests")>
+
 ''' <summary>
 ''' Runs each test on one UI thread, as the program runs, and answers the dialogs the program
 ''' shows with the buttons the test names.
@@ -39,6 +41,12 @@ Module Ui
             uiThread.IsBackground = True
             uiThread.Start()
             ready.WaitOne()
+            ' forms left open crash Mono's finalizer when the runner exits
+            AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() Run(Sub()
+                                                                          For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                                                              f.Dispose()
+                                                                          Next
+                                                                      End Sub)
         End If
         Dim err As ExceptionDispatchInfo = Nothing
         host.Invoke(New MethodInvoker(Sub()
@@ -66,7 +74,9 @@ Module Ui
         If answers.Count = 0 Then Return
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If f.Visible AndAlso f.Modal Then
-                Seen.Add(f.Text & ": " & String.Join(" ", AllTexts(f)))
+                ' Mono's MessageBox draws its text itself and keeps it in msgbox_text
+                Dim msg As Reflection.FieldInfo = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                Seen.Add(f.Text & ": " & String.Join(" ", AllTexts(f)) & If(msg Is Nothing, "", " " & CStr(msg.GetValue(f))))
                 Dim want As String = answers.Dequeue()
                 Dim b As Button = Buttons(f).FirstOrDefault(Function(x) x.Text.Replace("&", "").Equals(want, StringComparison.OrdinalIgnoreCase))
                 If b IsNot Nothing Then
@@ -98,3 +108,16 @@ Module Ui
         Return True
     End Function
 End Module
+
+''' <summary>
+''' Runs the test classes in name order, so J01 (which starts the program afresh and closes it) runs first:
+''' modules of the program keep the controls of the frmMain they first saw (AddFilesToListview.tabCtrl,
+''' FileAndFolderOpen.fb1), so no test may touch them before J01 has closed its window.
+''' </summary>
+Public Class ByClassName
+    Implements ITestCollectionOrderer
+
+    Public Function OrderTestCollections(ByVal testCollections As IEnumerable(Of Abstractions.ITestCollection)) As IEnumerable(Of Abstractions.ITestCollection) Implements ITestCollectionOrderer.OrderTestCollections
+        Return testCollections.OrderBy(Function(c) c.DisplayName, StringComparer.Ordinal)
+    End Function
+End Class

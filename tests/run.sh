@@ -14,7 +14,7 @@ trap 'kill $server' EXIT
 cd $out
 export MONO_IOMAP=all http_proxy=http://127.0.0.1:$PORT/ LD_LIBRARY_PATH=.
 set +e
-xvfb-run -a -s "-screen 0 1024x768x24" mono xunit.console.exe WiiGameManager.Tests.dll -parallel none -noshadow -xml results.xml
+timeout 1500 xvfb-run -a -s "-screen 0 1024x768x24" mono xunit.console.exe WiiGameManager.Tests.dll -parallel none -noshadow -xml results.xml
 rc=$?
 python3 -c "import xml.etree.ElementTree as E;a=E.parse('results.xml').getroot().find('assembly');print(a.get('passed'),'passed,',a.get('failed'),'failed')" || true
 exit $rc

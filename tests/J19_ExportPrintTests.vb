@@ -1,0 +1,185 @@
+Imports System.Drawing
+Imports System.Reflection
+
+Public Class J19_ExportPrintTests
+
+    <Fact>
+    Public Sub Export_all_selected_and_log_to_csv_then_clear_log()
+        Ui.Run(Sub()
+                   Dim dir As String = TcUi.Temp()
+                   TcUi.Shown()
+                   TcUi.Game(Main.lv1, "RXXE01", "Game One")
+                   TcUi.Game(Main.lv1, "RYYP01", "Game Two")
+                   Main.MyTabControl1.SelectedIndex = 0
+                   Main.lv1.Items(1).Selected = True
+                   Main.lv4.Items.Clear()
+                   Main.lv4.Items.Add(New ListViewItem(New String() {"RXXE01", "Game One", "Download Flat Cover", "Success", "now"}))
+                   TcUi.OnModal(TcUi.FileAs(dir & "/all.csv"), TcUi.Press("OK"), TcUi.FileAs(dir & "/sel.csv"), TcUi.Press("OK"), TcUi.FileAs(dir & "/log.csv"), TcUi.Press("OK"))
+                   Main.AllToCsvToolStripMenuItem.PerformClick()
+                   Main.SelectedToCsvToolStripMenuItem.PerformClick()
+                   Main.LogFileToCSVToolStripMenuItem.PerformClick()
+                   Main.ClearLogToolStripMenuItem.PerformClick()
+                   Main.lv1.Items.Clear()
+                   Assert.Equal({"ID,Title,Size,Scrubbed Size,Type,Region,Folder,File,Notes",
+                                 """RXXE01"",""Game One"",""1.00"",""0.90"","".iso"",""NTSC/U"",""/tmp/games"",""RXXE01.iso"","""""}, File.ReadAllLines(dir & "/all.csv").Take(2))
+                   Assert.Equal(3, File.ReadAllLines(dir & "/all.csv").Length)
+                   Assert.Equal(2, File.ReadAllLines(dir & "/sel.csv").Length)
+                   Assert.StartsWith("""RYYP01"",""Game Two""", File.ReadAllLines(dir & "/sel.csv")(1))
+                   Assert.Equal({"ID,Title,Action,Status,Time", """RXXE01"",""Game One"",""Download Flat Cover"",""Success"",""now"""}, File.ReadAllLines(dir & "/log.csv"))
+                   Assert.Contains(TcUi.Texts, Function(t) t.Contains("Exported Items to " & dir & "/log.csv"))
+                   Assert.Equal(0, Main.lv4.Items.Count)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Print_preview_of_the_list_and_of_the_selected_rows_with_separators()
+        Ui.Run(Sub()
+                   Dim got As New List(Of String), n0 As Integer = TcUi.Texts.Count
+                   TcUi.Shown()
+                   TcUi.Game(Main.lv1, "RXXE01", "Game One")
+                   TcUi.Game(Main.lv1, "RYYP01", "Game Two")
+                   Main.MyTabControl1.SelectedIndex = 0
+                   TcUi.OnModal(Preview(got), TcUi.Press("OK"), Preview(got))
+                   Main.PrintCurrentListToolStripMenuItem.PerformClick()
+                   Main.PrintSelectedItemsToolStripMenuItem.PerformClick()
+                   Main.lv1.Items(1).Selected = True
+                   Main.PrintSelectedItemsWithSeperatorsToolStripMenuItem.PerformClick()
+                   Main.lv1.Items.Clear()
+                   Dim hdr As String = Wii_Game_Manager.language.langConst27.PadRight(8) & Wii_Game_Manager.language.langConst28.PadRight(44) & Wii_Game_Manager.language.langConst29.PadRight(15) & Wii_Game_Manager.language.langConst30.PadRight(13)
+                   Assert.Equal(Wii_Game_Manager.language.langConst33 & "|" & hdr & "|False|1|" & "RXXE01".PadRight(8) & "Game One".PadRight(44) & "0.90".PadRight(15) & "NTSC/U".PadRight(13) & ";" & "RYYP01".PadRight(8) & "Game Two".PadRight(44) & "0.90".PadRight(15) & "PAL".PadRight(13), got(0))
+                   Assert.Contains(Wii_Game_Manager.language.langConst26, TcUi.Texts(n0 + 1))
+                   Assert.EndsWith("|True|1|" & "RYYP01".PadRight(8) & "Game Two".PadRight(44) & "0.90".PadRight(15) & "PAL".PadRight(13), got(1))
+               End Sub)
+    End Sub
+
+    ''' <summary>What the preview shows: title|column header|separators|pages|printed lines, then closes it.</summary>
+    Private Shared Function Preview(ByVal got As List(Of String)) As Action(Of Form)
+        Return Sub(f)
+                   Dim doc As Printing.PrintDocument = DirectCast(f, PrintPreviewDialog).Document
+                   Dim grid As Object = DirectCast(GetType(Printing.PrintDocument).GetField("PrintPage", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(doc), [Delegate]).Target
+                   Dim field As Func(Of String, Object) = Function(n) grid.GetType().GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(grid)
+                   Dim pc As New Printing.PreviewPrintController
+                   doc.PrintController = pc
+                   doc.Print()
+                   Dim rows As List(Of String()) = field("rows")
+                   got.Add(doc.DocumentName & "|" & field("options").ColHdr1 & "|" & field("separators") & "|" & pc.GetPreviewPageInfo().Length & "|" & String.Join(";", rows.SelectMany(Function(r) r)))
+                   f.Close()
+               End Sub
+    End Function
+
+End Class
+
+''' <summary>
+''' Helpers of the tests J17–J28: the main window, list rows, a temp folder, and the steps that
+''' answer the modal dialogs: each step runs on the next dialog that comes up on top.
+''' </summary>
+Module TcUi
+    Private steps As New Queue(Of Action(Of Form))
+    Private prev, waiting As Form, since As Date
+    Private WithEvents ticker As Timer
+    ''' <summary>Caption and texts of each dialog answered.</summary>
+    Public Texts As New List(Of String)
+
+    Public Function Temp() As String
+        Dim d As String = Path.Combine(Path.GetTempPath(), "tc" & Guid.NewGuid().ToString("N").Substring(0, 8))
+        Directory.CreateDirectory(d)
+        Return d
+    End Function
+
+    ''' <summary>Shows the main window if it is not and List A empty (first in every test; drops steps a failed test left).</summary>
+    Public Sub Shown()
+        steps.Clear()
+        prev = Nothing
+        If Not Main.Visible Then
+            If Not File.Exists(Path.Combine(AppDir, "settings.ini")) Then OnModal(Press("OK"))
+            Main.Show()
+        End If
+        Main.lv1.Items.Clear()
+    End Sub
+
+    ''' <summary>Closes the main window and starts it again (the next Main is a new one).</summary>
+    Public Sub Restart()
+        Dim form As Wii_Game_Manager.frmMain = Main
+        form.Close()
+        WaitFor(Function() form.IsDisposed, 10)
+        Shown()
+    End Sub
+
+    ''' <summary>A List A / List B row as the program fills it (the ID's 4th letter is the region).</summary>
+    Public Sub Game(ByVal lv As ListView, ByVal id As String, ByVal title As String)
+        lv.Items.Add(New ListViewItem(New String() {id, title, "1.00", "0.90", ".iso", If(id(3) = "E", "NTSC/U", "PAL"), "/tmp/games", id & ".iso", "", CStr(lv.Items.Count)}))
+    End Sub
+
+    Public Sub OnModal(ByVal ParamArray acts() As Action(Of Form))
+        For Each a As Action(Of Form) In acts
+            steps.Enqueue(a)
+        Next
+        If ticker Is Nothing Then ticker = New Timer With {.Interval = 100}
+        ticker.Start()
+    End Sub
+
+    Private Sub ticker_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles ticker.Tick
+        Dim f As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Visible AndAlso x.Modal)
+        If f Is Nothing Then Return
+        If steps.Count = 0 OrElse f Is prev Then
+            ' A dialog no step answers (the job went wrong) is closed after 20 s: the test fails, the run goes on.
+            If f IsNot waiting Then waiting = f : since = Now
+            If Now > since.AddSeconds(20) Then Texts.Add("unanswered: " & f.Text) : waiting = Nothing : f.Close()
+            Return
+        End If
+        prev = f
+        AddHandler f.VisibleChanged, AddressOf Hidden
+        Dim msg As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Texts.Add(f.Text & ": " & If(msg IsNot Nothing, msg.GetValue(f), "") & " " & String.Join(" ", All(f).Select(Function(c) c.Text)))
+        Dim act As Action(Of Form) = steps.Dequeue()
+        ' Run after the tick, so a step may open a dialog of its own.
+        f.BeginInvoke(New MethodInvoker(Sub()
+                                            Try
+                                                act(f)
+                                            Catch ex As Exception
+                                                Texts.Add("step failed: " & ex.ToString())
+                                                f.Close()
+                                            End Try
+                                        End Sub))
+    End Sub
+
+    Private Sub Hidden(ByVal sender As Object, ByVal e As EventArgs)
+        RemoveHandler DirectCast(sender, Form).VisibleChanged, AddressOf Hidden
+        If sender Is prev Then prev = Nothing
+    End Sub
+
+    Public Function All(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(All(x)))
+    End Function
+
+    ''' <summary>Clicks the button with this text (else closes with OK / Cancel).</summary>
+    Public Function Press(ByVal text As String) As Action(Of Form)
+        Return Sub(f)
+                   Dim b As Button = All(f).OfType(Of Button).FirstOrDefault(Function(x) x.Text.Replace("&", "") = text)
+                   If b IsNot Nothing Then b.PerformClick() Else f.DialogResult = If(text = "Cancel", DialogResult.Cancel, DialogResult.OK)
+               End Sub
+    End Function
+
+    ''' <summary>Types text into the dialog's first text box (InputBox) and clicks OK.</summary>
+    Public Function Enter(ByVal text As String) As Action(Of Form)
+        Return Sub(f)
+                   All(f).OfType(Of TextBox).First().Text = text
+                   Press("OK")(f)
+               End Sub
+    End Function
+
+    ''' <summary>
+    ''' Types the file name into Mono's open / save dialog and clicks Open / Save. Mono checks that the
+    ''' folder it shows exists (it starts in the last one used, kept in ~/.mono): it shows the file's folder first.
+    ''' </summary>
+    Public Function FileAs(ByVal file As String) As Action(Of Form)
+        Return Sub(f)
+                   Dim flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+                   Dim dlg As Object = f.GetType().GetField("owner", flags).GetValue(f)
+                   Dim view As Object = GetType(FileDialog).GetField("mwfFileView", flags).GetValue(dlg)
+                   view.GetType().GetMethod("ChangeDirectory", {GetType(Object), GetType(String), GetType(String)}).Invoke(view, {Nothing, Path.GetDirectoryName(file), GetType(FileDialog).GetProperty("CustomFilter", flags).GetValue(dlg)})
+                   All(f).OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
+                   All(f).OfType(Of Button).First(Function(x) x.Text.Replace("&", "") = "Save" Or x.Text.Replace("&", "") = "Open").PerformClick()
+               End Sub
+    End Function
+End Module
