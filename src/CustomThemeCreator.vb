@@ -329,8 +329,8 @@ Partial Public Class CustomThemeCreator
 #Region "TestMenuAppearance"
 
     Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
-        ' Disposing also closes the window, and afterwards the form cannot be reused.
-        Me.Dispose()
+        ' Closing ends the dialog; Mono leaves the main window disabled when a dialog is disposed.
+        Me.Close()
     End Sub
 
     ''' <summary>
