@@ -1,64 +1,68 @@
-Imports System.Drawing
+Imports System.Drawing.Printing
 Imports System.Reflection
+Imports Wii_Game_Manager
 
 Public Class J19_ExportPrintTests
 
     <Fact>
     Public Sub Export_all_selected_and_log_to_csv_then_clear_log()
-        Ui.Run(Sub()
-                   Dim dir As String = TcUi.Temp()
-                   TcUi.Shown()
-                   TcUi.Game(Main.lv1, "RXXE01", "Game One")
-                   TcUi.Game(Main.lv1, "RYYP01", "Game Two")
-                   Main.MyTabControl1.SelectedIndex = 0
-                   Main.lv1.Items(1).Selected = True
-                   Main.lv4.Items.Clear()
-                   Main.lv4.Items.Add(New ListViewItem(New String() {"RXXE01", "Game One", "Download Flat Cover", "Success", "now"}))
-                   TcUi.OnModal(TcUi.FileAs(dir & "/all.csv"), TcUi.Press("OK"), TcUi.FileAs(dir & "/sel.csv"), TcUi.Press("OK"), TcUi.FileAs(dir & "/log.csv"), TcUi.Press("OK"))
-                   Main.AllToCsvToolStripMenuItem.PerformClick()
-                   Main.SelectedToCsvToolStripMenuItem.PerformClick()
-                   Main.LogFileToCSVToolStripMenuItem.PerformClick()
-                   Main.ClearLogToolStripMenuItem.PerformClick()
-                   Main.lv1.Items.Clear()
-                   Assert.Equal({"ID,Title,Size,Scrubbed Size,Type,Region,Folder,File,Notes",
-                                 """RXXE01"",""Game One"",""1.00"",""0.90"","".iso"",""NTSC/U"",""/tmp/games"",""RXXE01.iso"","""""}, File.ReadAllLines(dir & "/all.csv").Take(2))
-                   Assert.Equal(3, File.ReadAllLines(dir & "/all.csv").Length)
-                   Assert.Equal(2, File.ReadAllLines(dir & "/sel.csv").Length)
-                   Assert.StartsWith("""RYYP01"",""Game Two""", File.ReadAllLines(dir & "/sel.csv")(1))
-                   Assert.Equal({"ID,Title,Action,Status,Time", """RXXE01"",""Game One"",""Download Flat Cover"",""Success"",""now"""}, File.ReadAllLines(dir & "/log.csv"))
-                   Assert.Contains(TcUi.Texts, Function(t) t.Contains("Exported Items to " & dir & "/log.csv"))
-                   Assert.Equal(0, Main.lv4.Items.Count)
-               End Sub)
+        Ui.Run(AddressOf Export)
     End Sub
 
     <Fact>
     Public Sub Print_preview_of_the_list_and_of_the_selected_rows_with_separators()
-        Ui.Run(Sub()
-                   Dim got As New List(Of String), n0 As Integer = TcUi.Texts.Count
-                   TcUi.Shown()
-                   TcUi.Game(Main.lv1, "RXXE01", "Game One")
-                   TcUi.Game(Main.lv1, "RYYP01", "Game Two")
-                   Main.MyTabControl1.SelectedIndex = 0
-                   TcUi.OnModal(Preview(got), TcUi.Press("OK"), Preview(got))
-                   Main.PrintCurrentListToolStripMenuItem.PerformClick()
-                   Main.PrintSelectedItemsToolStripMenuItem.PerformClick()
-                   Main.lv1.Items(1).Selected = True
-                   Main.PrintSelectedItemsWithSeperatorsToolStripMenuItem.PerformClick()
-                   Main.lv1.Items.Clear()
-                   Dim hdr As String = Wii_Game_Manager.language.langConst27.PadRight(8) & Wii_Game_Manager.language.langConst28.PadRight(44) & Wii_Game_Manager.language.langConst29.PadRight(15) & Wii_Game_Manager.language.langConst30.PadRight(13)
-                   Assert.Equal(Wii_Game_Manager.language.langConst33 & "|" & hdr & "|False|1|" & "RXXE01".PadRight(8) & "Game One".PadRight(44) & "0.90".PadRight(15) & "NTSC/U".PadRight(13) & ";" & "RYYP01".PadRight(8) & "Game Two".PadRight(44) & "0.90".PadRight(15) & "PAL".PadRight(13), got(0))
-                   Assert.Contains(Wii_Game_Manager.language.langConst26, TcUi.Texts(n0 + 1))
-                   Assert.EndsWith("|True|1|" & "RYYP01".PadRight(8) & "Game Two".PadRight(44) & "0.90".PadRight(15) & "PAL".PadRight(13), got(1))
-               End Sub)
+        Ui.Run(AddressOf Print)
     End Sub
 
-    ''' <summary>What the preview shows: title|column header|separators|pages|printed lines, then closes it.</summary>
+    Private Shared Sub Export()
+        Dim dir As String = TcUi.Temp()
+        TcUi.Shown()
+        TcUi.Game(Main.lv1, "RXXE01", "Game One")
+        TcUi.Game(Main.lv1, "RYYP01", "Game Two")
+        Main.lv1.Items(1).Selected = True
+        Main.lv4.Items.Clear()
+        Main.lv4.Items.Add(New ListViewItem(New String() {"RXXE01", "Game One", "Download Flat Cover", "Success", "now"}))
+        TcUi.OnModal(TcUi.FileAs(dir & "/all.csv"), TcUi.Press("OK"), TcUi.FileAs(dir & "/sel.csv"), TcUi.Press("OK"), TcUi.FileAs(dir & "/log.csv"), TcUi.Press("OK"))
+        Main.AllToCsvToolStripMenuItem.PerformClick()
+        Main.SelectedToCsvToolStripMenuItem.PerformClick()
+        Main.LogFileToCSVToolStripMenuItem.PerformClick()
+        Main.ClearLogToolStripMenuItem.PerformClick()
+        Main.lv1.Items.Clear()
+        Dim all() As String = File.ReadAllLines(dir & "/all.csv"), sel() As String = File.ReadAllLines(dir & "/sel.csv")
+        Assert.Equal({"ID,Title,Size,Scrubbed Size,Type,Region,Folder,File,Notes", """RXXE01"",""Game One"",""1.00"",""0.90"","".iso"",""NTSC/U"",""/tmp/games"",""RXXE01.iso"","""""}, all.Take(2))
+        Assert.Equal({3, 2}, {all.Length, sel.Length})
+        Assert.StartsWith("""RYYP01"",""Game Two""", sel(1))
+        Assert.Equal({"ID,Title,Action,Status,Time", """RXXE01"",""Game One"",""Download Flat Cover"",""Success"",""now"""}, File.ReadAllLines(dir & "/log.csv"))
+        Assert.Contains(TcUi.Texts, Function(t) t.Contains("Exported Items to " & dir & "/log.csv"))
+        Assert.Equal(0, Main.lv4.Items.Count)
+    End Sub
+
+    Private Shared Sub Print()
+        Dim got As New List(Of String), n0 As Integer = TcUi.Texts.Count
+        TcUi.Shown()
+        TcUi.Game(Main.lv1, "RXXE01", "Game One")
+        TcUi.Game(Main.lv1, "RYYP01", "Game Two")
+        TcUi.OnModal(Preview(got), TcUi.Press("OK"), Preview(got))
+        Main.PrintCurrentListToolStripMenuItem.PerformClick()
+        Main.PrintSelectedItemsToolStripMenuItem.PerformClick()
+        Main.lv1.Items(1).Selected = True
+        Main.PrintSelectedItemsWithSeperatorsToolStripMenuItem.PerformClick()
+        Main.lv1.Items.Clear()
+        Dim hdr As String = language.langConst27.PadRight(8) & language.langConst28.PadRight(44) & language.langConst29.PadRight(15) & language.langConst30.PadRight(13)
+        Dim one As String = "RXXE01".PadRight(8) & "Game One".PadRight(44) & "0.90".PadRight(15) & "NTSC/U".PadRight(13)
+        Dim two As String = "RYYP01".PadRight(8) & "Game Two".PadRight(44) & "0.90".PadRight(15) & "PAL".PadRight(13)
+        Assert.Equal(language.langConst33 & "|" & hdr & "|False|1|" & one & ";" & two, got(0))
+        Assert.Contains(language.langConst26, TcUi.Texts(n0 + 1))
+        Assert.EndsWith("|True|1|" & two, got(1))
+    End Sub
+
+    ''' <summary>What the preview shows: title|column header|separators|pages|printed lines; then closes it.</summary>
     Private Shared Function Preview(ByVal got As List(Of String)) As Action(Of Form)
         Return Sub(f)
-                   Dim doc As Printing.PrintDocument = DirectCast(f, PrintPreviewDialog).Document
-                   Dim grid As Object = DirectCast(GetType(Printing.PrintDocument).GetField("PrintPage", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(doc), [Delegate]).Target
+                   Dim doc As PrintDocument = DirectCast(f, PrintPreviewDialog).Document
+                   Dim grid As Object = DirectCast(GetType(PrintDocument).GetField("PrintPage", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(doc), [Delegate]).Target
                    Dim field As Func(Of String, Object) = Function(n) grid.GetType().GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(grid)
-                   Dim pc As New Printing.PreviewPrintController
+                   Dim pc As New PreviewPrintController
                    doc.PrintController = pc
                    doc.Print()
                    Dim rows As List(Of String()) = field("rows")
@@ -70,8 +74,8 @@ Public Class J19_ExportPrintTests
 End Class
 
 ''' <summary>
-''' Helpers of the tests J17–J28: the main window, list rows, a temp folder, and the steps that
-''' answer the modal dialogs: each step runs on the next dialog that comes up on top.
+''' Helpers of the tests J17–J28: the main window, list rows, a temp folder, and steps that answer the
+''' modal dialogs, each step on the next dialog that comes up on top.
 ''' </summary>
 Module TcUi
     Private steps As New Queue(Of Action(Of Form))
@@ -81,23 +85,24 @@ Module TcUi
     Public Texts As New List(Of String)
 
     Public Function Temp() As String
-        Dim d As String = Path.Combine(Path.GetTempPath(), "tc" & Guid.NewGuid().ToString("N").Substring(0, 8))
-        Directory.CreateDirectory(d)
-        Return d
+        Return Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "tc" & Guid.NewGuid().ToString("N").Substring(0, 8))).FullName
     End Function
 
-    ''' <summary>Shows the main window if it is not and List A empty (first in every test; drops steps a failed test left).</summary>
+    ''' <summary>First in every test: the main window shown, its queue running, List A empty and open; no steps left.</summary>
     Public Sub Shown()
         steps.Clear()
         prev = Nothing
+        OnModal()
         If Not Main.Visible Then
             If Not File.Exists(Path.Combine(AppDir, "settings.ini")) Then OnModal(Press("OK"))
             Main.Show()
         End If
+        Main.Timer1.Start()
         Main.lv1.Items.Clear()
+        Main.MyTabControl1.SelectedIndex = 0
     End Sub
 
-    ''' <summary>Closes the main window and starts it again (the next Main is a new one).</summary>
+    ''' <summary>Closes the main window and starts a new one.</summary>
     Public Sub Restart()
         Dim form As Wii_Game_Manager.frmMain = Main
         form.Close()
@@ -109,6 +114,10 @@ Module TcUi
     Public Sub Game(ByVal lv As ListView, ByVal id As String, ByVal title As String)
         lv.Items.Add(New ListViewItem(New String() {id, title, "1.00", "0.90", ".iso", If(id(3) = "E", "NTSC/U", "PAL"), "/tmp/games", id & ".iso", "", CStr(lv.Items.Count)}))
     End Sub
+
+    Public Function Row(ByVal item As ListViewItem) As String
+        Return String.Join("|", item.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))
+    End Function
 
     Public Sub OnModal(ByVal ParamArray acts() As Action(Of Form))
         For Each a As Action(Of Form) In acts
@@ -132,7 +141,7 @@ Module TcUi
         Dim msg As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
         Texts.Add(f.Text & ": " & If(msg IsNot Nothing, msg.GetValue(f), "") & " " & String.Join(" ", All(f).Select(Function(c) c.Text)))
         Dim act As Action(Of Form) = steps.Dequeue()
-        ' Run after the tick, so a step may open a dialog of its own.
+        ' Run after the tick, so that a step may open a dialog of its own.
         f.BeginInvoke(New MethodInvoker(Sub()
                                             Try
                                                 act(f)
@@ -160,7 +169,7 @@ Module TcUi
                End Sub
     End Function
 
-    ''' <summary>Types text into the dialog's first text box (InputBox) and clicks OK.</summary>
+    ''' <summary>Types text into the dialog's text box (InputBox) and clicks OK.</summary>
     Public Function Enter(ByVal text As String) As Action(Of Form)
         Return Sub(f)
                    All(f).OfType(Of TextBox).First().Text = text
@@ -169,8 +178,8 @@ Module TcUi
     End Function
 
     ''' <summary>
-    ''' Types the file name into Mono's open / save dialog and clicks Open / Save. Mono checks that the
-    ''' folder it shows exists (it starts in the last one used, kept in ~/.mono): it shows the file's folder first.
+    ''' Types the file name into Mono's open / save dialog and clicks Open / Save. Mono checks that the folder
+    ''' it shows exists (it starts in the last one used, kept in ~/.mono), so it is shown the file's folder first.
     ''' </summary>
     Public Function FileAs(ByVal file As String) As Action(Of Form)
         Return Sub(f)

@@ -2,7 +2,62 @@ Imports Wii_Game_Manager
 
 Public Class J27_FormatAboutTests
 
-    ''' <summary>Picks this drive in the drive picker (Linux drives cannot be listed: a folder stands in).</summary>
+    <Fact>
+    Public Sub Format_a_folder_as_WBFS_after_the_drive_is_chosen_and_confirmed()
+        Ui.Run(AddressOf Wbfs)
+    End Sub
+
+    <Fact>
+    Public Sub Format_a_folder_as_FAT32()
+        Ui.Run(AddressOf Fat32)
+    End Sub
+
+    <Fact>
+    Public Sub About_shows_title_and_version_and_Donate_its_message()
+        Ui.Run(AddressOf About)
+    End Sub
+
+    Private Shared Sub Wbfs()
+        ' The handler passes the drive's first two characters: a two-letter folder beside the program.
+        Dim drive As String = Path.Combine(AppDir, "tw")
+        If Directory.Exists(drive) Then Directory.Delete(drive, True)
+        TcUi.Shown()
+        Dim n0 As Integer = TcUi.Texts.Count
+        TcUi.OnModal(Pick("tw\"), TcUi.Press("Yes"), TcUi.Press("OK"))
+        Main.WBFSToolStripMenuItem.PerformClick()
+        Assert.True(File.Exists(Path.Combine(drive, "wbfs_partition")))
+        Directory.Delete(drive, True)
+        Assert.Contains(language.langConst41 & " tw " & language.langConst42, TcUi.Texts(n0 + 1))
+        Assert.Contains(language.langConst41 & " tw " & language.langConst44, TcUi.Texts(n0 + 2))
+    End Sub
+
+    Private Shared Sub Fat32()
+        Dim drive As String = TcUi.Temp()
+        File.WriteAllText(Path.Combine(drive, "old.txt"), "x")
+        TcUi.Shown()
+        TcUi.OnModal(Pick(drive & "\"), TcUi.Press("OK"))
+        Main.Fat32ToolStripMenuItem.PerformClick()
+        Assert.Empty(Directory.GetFileSystemEntries(drive))
+        Assert.Contains(language.langConst41 & " " & drive & " " & language.langConst49, TcUi.Texts.Last())
+    End Sub
+
+    Private Shared Sub About()
+        Dim shown As String = Nothing
+        TcUi.Shown()
+        TcUi.OnModal(Sub(f)
+                         Dim a As AboutBox1 = f
+                         shown = a.Text & "|" & a.LabelVersion.Text
+                         a.OKButton.PerformClick()
+                     End Sub, TcUi.Press("OK"))
+        Main.HelpToolStripMenuItem.PerformClick()
+        Main.DonateToolStripMenuItem.PerformClick()
+        ' My.Application.Info reads the entry assembly: in use the program, here the test runner.
+        Dim info As Microsoft.VisualBasic.ApplicationServices.AssemblyInfo = Wii_Game_Manager.My.MyProject.Application.Info
+        Assert.Equal("About " & If(info.Title <> "", info.Title, info.AssemblyName) & "|Version " & info.Version.ToString(), shown)
+        Assert.StartsWith("How To Donate: If you would like to donate", TcUi.Texts.Last())
+    End Sub
+
+    ''' <summary>Picks this drive in the drive picker (Linux drives are not listed: a folder stands in).</summary>
     Private Shared Function Pick(ByVal drive As String) As Action(Of Form)
         Return Sub(f)
                    Dim sd As select_drive = f
@@ -10,55 +65,5 @@ Public Class J27_FormatAboutTests
                    sd.OK_Button.PerformClick()
                End Sub
     End Function
-
-    <Fact>
-    Public Sub Format_a_folder_as_WBFS_after_the_drive_is_chosen_and_confirmed()
-        Ui.Run(Sub()
-                   ' The handler passes the first two characters of the drive: a two-letter folder beside the program.
-                   Dim drive As String = Path.Combine(AppDir, "tw")
-                   If Directory.Exists(drive) Then Directory.Delete(drive, True)
-                   TcUi.Shown()
-                   Dim n0 As Integer = TcUi.Texts.Count
-                   TcUi.OnModal(Pick("tw\"), TcUi.Press("Yes"), TcUi.Press("OK"))
-                   Main.WBFSToolStripMenuItem.PerformClick()
-                   Assert.True(File.Exists(Path.Combine(drive, "wbfs_partition")))
-                   Directory.Delete(drive, True)
-                   Assert.Contains(language.langConst41 & " tw " & language.langConst42, TcUi.Texts(n0 + 1))
-                   Assert.Contains(language.langConst41 & " tw " & language.langConst44, TcUi.Texts(n0 + 2))
-               End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub Format_a_folder_as_FAT32()
-        Ui.Run(Sub()
-                   Dim drive As String = TcUi.Temp()
-                   File.WriteAllText(Path.Combine(drive, "old.txt"), "x")
-                   TcUi.Shown()
-                   TcUi.OnModal(Pick(drive & "\"), TcUi.Press("OK"))
-                   Main.Fat32ToolStripMenuItem.PerformClick()
-                   Assert.Empty(Directory.GetFileSystemEntries(drive))
-                   Assert.Contains(language.langConst41 & " " & drive & " " & language.langConst49, TcUi.Texts.Last())
-               End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub About_shows_title_and_version_and_Donate_its_message()
-        Ui.Run(Sub()
-                   Dim shown As String = Nothing
-                   TcUi.Shown()
-                   TcUi.OnModal(Sub(f)
-                                    Dim a As AboutBox1 = f
-                                    shown = a.Text & "|" & a.LabelVersion.Text
-                                    a.OKButton.PerformClick()
-                                End Sub, TcUi.Press("OK"))
-                   Main.HelpToolStripMenuItem.PerformClick()
-                   Main.DonateToolStripMenuItem.PerformClick()
-                   ' My.Application.Info reads the entry assembly: here the test runner, in use the program.
-                   Dim asm As Reflection.Assembly = Reflection.Assembly.GetEntryAssembly()
-                   Dim title As String = DirectCast(asm.GetCustomAttributes(GetType(Reflection.AssemblyTitleAttribute), False)(0), Reflection.AssemblyTitleAttribute).Title
-                   Assert.Equal("About " & title & "|Version " & asm.GetName().Version.ToString(), shown)
-                   Assert.StartsWith("How To Donate: If you would like to donate", TcUi.Texts.Last())
-               End Sub)
-    End Sub
 
 End Class
