@@ -200,7 +200,7 @@ Partial Public Class frmMain
         ' Timer1 is paused while the titles dialog is open, and the titles are refreshed before it
         ' resumes.
         Timer1.Stop()
-        If Custom_Titles.ShowDialog(Me) = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
+        If Custom_Titles.ShowDialog(Me) = System.Windows.Forms.DialogResult.Cancel Then Timer1.Start() : Exit Sub
         Refresh_Titles()
         Timer1.Start()
     End Sub
