@@ -103,8 +103,7 @@ Partial Public Class CustomThemeCreator
                         ' "false" means the theme has no image. The image already shown is then
                         ' left in place rather than cleared.
                         If Not split(1) = "false" Then
-                            ' Image.FromFile throws if the file is missing or not an image, and it
-                            ' keeps the file locked while the image is in use.
+                            ' ImageFromFile throws if the file is missing or not an image.
                             BackgroundImage = ImageFromFile(Handle_Backslash(dir, 1) & split(1))
                             ofd1.FileName = Handle_Backslash(dir, 1) & split(1)
                         End If

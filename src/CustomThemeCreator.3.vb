@@ -23,8 +23,6 @@ Partial Class CustomThemeCreator
             ofd5.FileName = Nothing
             Return
         End If
-        ' Image.FromFile keeps the file open until the image is disposed, so the chosen file stays
-        ' locked while it is shown.
         ThemeIconToolStripMenuItem1.Image = ImageFromFile(ofd5.FileName)
     End Sub
 

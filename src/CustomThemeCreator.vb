@@ -194,9 +194,7 @@ Partial Public Class CustomThemeCreator
                 ofd1.FileName = Nothing
                 Exit Sub
             End If
-            ' Image.FromFile keeps the file open for as long as the image lives, so the chosen
-            ' picture cannot be replaced or deleted on disk while it is shown. A file that has an
-            ' accepted extension but no valid image data makes this call throw.
+            ' A file that has an accepted extension but no valid image data makes this call throw.
             Me.BackgroundImage = ImageFromFile(ofd1.FileName)
         End If
     End Sub
@@ -291,8 +289,7 @@ Partial Public Class CustomThemeCreator
                 ofd2.FileName = Nothing
                 Exit Sub
             End If
-            ' The picture is used as the status label's icon, and the file stays open for as long
-            ' as the image is in use.
+            ' The picture is used as the status label's icon.
             ToolStripStatusLabel1.Image = ImageFromFile(ofd2.FileName)
         End If
     End Sub

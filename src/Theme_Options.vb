@@ -47,7 +47,7 @@ Module Theme_Options
             If i > 1 Then
                 strLine = CustomThemeCreator.Remove_CrLf(strLine)
                 ' The whole line is lowercased before splitting, so keys match case-insensitively
-                ' and image file names reach Image.FromFile in lower case. For example,
+                ' and image file names reach ImageFromFile in lower case. For example,
                 ' "FrmImage=My_BG.png" gives key "frmimage" and value "my_bg.png". Anything after
                 ' a second "=" is dropped.
                 tmparray = strLine.ToLower.Split("="c)
@@ -215,8 +215,7 @@ Module Theme_Options
                         Custom_Titles.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
                     Case Is = "frmimage"
                         ' The literal "false" means no image. The value is already lowercased, so
-                        ' "False" matches as well. Image.FromFile keeps the file open until the
-                        ' image is disposed.
+                        ' "False" matches as well.
                         If Not tmparray(1) = "false" Then frmMain.BackgroundImage = ImageFromFile(Common_Functions.Handle_Backslash(thmDir, 1) & tmparray(1))
                     Case Is = "ssbackground"
                         frmMain.ss1.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)

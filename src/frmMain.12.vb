@@ -178,29 +178,9 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    'Menu Covers: cover shown in the main window (Set_Picturebox_Dimensions saves the setting)
-    Private Sub HideCoversToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles HideCoversToolStripMenuItem.Click
-        Set_Picturebox_Dimensions("none")
-        frmMain_Resize(Nothing, Nothing)
-        Select_Checked_Menus()
-    End Sub
-    Private Sub ShowFlatCoverToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ShowFlatCoverToolStripMenuItem.Click
-        Set_Picturebox_Dimensions("flat")
-        frmMain_Resize(Nothing, Nothing)
-        Select_Checked_Menus()
-    End Sub
-    Private Sub Show3dCoverToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles Show3dCoverToolStripMenuItem.Click
-        Set_Picturebox_Dimensions("3d")
-        frmMain_Resize(Nothing, Nothing)
-        Select_Checked_Menus()
-    End Sub
-    Private Sub ShowDiscCoverToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ShowDiscCoverToolStripMenuItem.Click
-        Set_Picturebox_Dimensions("disc")
-        frmMain_Resize(Nothing, Nothing)
-        Select_Checked_Menus()
-    End Sub
-    Private Sub ShowFullCoverToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ShowFullCoverToolStripMenuItem.Click
-        Set_Picturebox_Dimensions("full")
+    'Menu Covers: cover shown in the main window, the item's Tag (Set_Picturebox_Dimensions saves the setting)
+    Private Sub CoverDisplayToolStripMenuItems_Click(sender As System.Object, e As System.EventArgs) Handles HideCoversToolStripMenuItem.Click, ShowFlatCoverToolStripMenuItem.Click, Show3dCoverToolStripMenuItem.Click, ShowDiscCoverToolStripMenuItem.Click, ShowFullCoverToolStripMenuItem.Click
+        Set_Picturebox_Dimensions(CType(sender, ToolStripMenuItem).Tag)
         frmMain_Resize(Nothing, Nothing)
         Select_Checked_Menus()
     End Sub

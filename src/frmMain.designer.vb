@@ -370,26 +370,31 @@ Partial Class frmMain
         'HideCoversToolStripMenuItem
         '
         Me.HideCoversToolStripMenuItem.Name = "HideCoversToolStripMenuItem"
+        Me.HideCoversToolStripMenuItem.Tag = "none"
         Me.HideCoversToolStripMenuItem.Text = "Hide Covers"
         '
         'ShowFlatCoverToolStripMenuItem
         '
         Me.ShowFlatCoverToolStripMenuItem.Name = "ShowFlatCoverToolStripMenuItem"
+        Me.ShowFlatCoverToolStripMenuItem.Tag = "flat"
         Me.ShowFlatCoverToolStripMenuItem.Text = "Show Flat Cover"
         '
         'Show3dCoverToolStripMenuItem
         '
         Me.Show3dCoverToolStripMenuItem.Name = "Show3dCoverToolStripMenuItem"
+        Me.Show3dCoverToolStripMenuItem.Tag = "3d"
         Me.Show3dCoverToolStripMenuItem.Text = "Show 3D Cover"
         '
         'ShowDiscCoverToolStripMenuItem
         '
         Me.ShowDiscCoverToolStripMenuItem.Name = "ShowDiscCoverToolStripMenuItem"
+        Me.ShowDiscCoverToolStripMenuItem.Tag = "disc"
         Me.ShowDiscCoverToolStripMenuItem.Text = "Show Disc Cover"
         '
         'ShowFullCoverToolStripMenuItem
         '
         Me.ShowFullCoverToolStripMenuItem.Name = "ShowFullCoverToolStripMenuItem"
+        Me.ShowFullCoverToolStripMenuItem.Tag = "full"
         Me.ShowFullCoverToolStripMenuItem.Text = "Show Full Cover"
         '
         'ShowAllCoversAvailableToolStripMenuItem
@@ -706,46 +711,55 @@ Partial Class frmMain
         'EnglishToolStripMenuItem1
         '
         Me.EnglishToolStripMenuItem1.Name = "EnglishToolStripMenuItem1"
+        Me.EnglishToolStripMenuItem1.Tag = "EN"
         Me.EnglishToolStripMenuItem1.Text = "English"
         '
         'SpanishToolStripMenuItem1
         '
         Me.SpanishToolStripMenuItem1.Name = "SpanishToolStripMenuItem1"
+        Me.SpanishToolStripMenuItem1.Tag = "ES"
         Me.SpanishToolStripMenuItem1.Text = "Spanish"
         '
         'DutchToolStripMenuItem1
         '
         Me.DutchToolStripMenuItem1.Name = "DutchToolStripMenuItem1"
+        Me.DutchToolStripMenuItem1.Tag = "NL"
         Me.DutchToolStripMenuItem1.Text = "Dutch"
         '
         'FrenchToolStripMenuItem1
         '
         Me.FrenchToolStripMenuItem1.Name = "FrenchToolStripMenuItem1"
+        Me.FrenchToolStripMenuItem1.Tag = "FR"
         Me.FrenchToolStripMenuItem1.Text = "French"
         '
         'PortugueseToolStripMenuItem1
         '
         Me.PortugueseToolStripMenuItem1.Name = "PortugueseToolStripMenuItem1"
+        Me.PortugueseToolStripMenuItem1.Tag = "PT"
         Me.PortugueseToolStripMenuItem1.Text = "Portuguese"
         '
         'ItalianToolStripMenuItem1
         '
         Me.ItalianToolStripMenuItem1.Name = "ItalianToolStripMenuItem1"
+        Me.ItalianToolStripMenuItem1.Tag = "IT"
         Me.ItalianToolStripMenuItem1.Text = "Italian"
         '
         'GermanToolStripMenuItem1
         '
         Me.GermanToolStripMenuItem1.Name = "GermanToolStripMenuItem1"
+        Me.GermanToolStripMenuItem1.Tag = "DE"
         Me.GermanToolStripMenuItem1.Text = "German"
         '
         'KoreanToolStripMenuItem1
         '
         Me.KoreanToolStripMenuItem1.Name = "KoreanToolStripMenuItem1"
+        Me.KoreanToolStripMenuItem1.Tag = "KO"
         Me.KoreanToolStripMenuItem1.Text = "Korean"
         '
         'JapaneseToolStripMenuItem1
         '
         Me.JapaneseToolStripMenuItem1.Name = "JapaneseToolStripMenuItem1"
+        Me.JapaneseToolStripMenuItem1.Tag = "JA"
         Me.JapaneseToolStripMenuItem1.Text = "Japanese"
         '
         'ProgramLanguageToolStripMenuItem

@@ -287,49 +287,9 @@ Partial Public Class frmMain
         Select_Checked_Menus()
     End Sub
 
-    'Menu Change Titles Language (the code goes into the titles.txt download address)
-    Private Sub EnglishToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EnglishToolStripMenuItem1.Click
-        myset_titles_language = "EN"
-        Save_Settings()
-        Select_Checked_Menus()
-    End Sub
-    Private Sub SpanishToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SpanishToolStripMenuItem1.Click
-        myset_titles_language = "ES"
-        Save_Settings()
-        Select_Checked_Menus()
-    End Sub
-    Private Sub DutchToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DutchToolStripMenuItem1.Click
-        myset_titles_language = "NL"
-        Save_Settings()
-        Select_Checked_Menus()
-    End Sub
-    Private Sub FrenchToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FrenchToolStripMenuItem1.Click
-        myset_titles_language = "FR"
-        Save_Settings()
-        Select_Checked_Menus()
-    End Sub
-    Private Sub PortugueseToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PortugueseToolStripMenuItem1.Click
-        myset_titles_language = "PT"
-        Save_Settings()
-        Select_Checked_Menus()
-    End Sub
-    Private Sub ItalianToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ItalianToolStripMenuItem1.Click
-        myset_titles_language = "IT"
-        Save_Settings()
-        Select_Checked_Menus()
-    End Sub
-    Private Sub GermanToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GermanToolStripMenuItem1.Click
-        myset_titles_language = "DE"
-        Save_Settings()
-        Select_Checked_Menus()
-    End Sub
-    Private Sub KoreanToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KoreanToolStripMenuItem1.Click
-        myset_titles_language = "KO"
-        Save_Settings()
-        Select_Checked_Menus()
-    End Sub
-    Private Sub JapaneseToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles JapaneseToolStripMenuItem1.Click
-        myset_titles_language = "JA"
+    'Menu Change Titles Language (the item's Tag is the code that goes into the titles.txt download address)
+    Private Sub TitlesLanguageToolStripMenuItems_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EnglishToolStripMenuItem1.Click, SpanishToolStripMenuItem1.Click, DutchToolStripMenuItem1.Click, FrenchToolStripMenuItem1.Click, PortugueseToolStripMenuItem1.Click, ItalianToolStripMenuItem1.Click, GermanToolStripMenuItem1.Click, KoreanToolStripMenuItem1.Click, JapaneseToolStripMenuItem1.Click
+        myset_titles_language = CType(sender, ToolStripMenuItem).Tag
         Save_Settings()
         Select_Checked_Menus()
     End Sub
