@@ -51,10 +51,17 @@ Module Ui
         Dim err As ExceptionDispatchInfo = Nothing
         host.Invoke(New MethodInvoker(Sub()
                                           answers.Clear()
+                                          ' the queue runs only inside a test: a tick between tests would
+                                          ' start the next test from inside its copy's DoEvents
+                                          Dim form As Wii_Game_Manager.frmMain = Wii_Game_Manager.My.MyProject.Forms.m_frmMain
+                                          If form IsNot Nothing AndAlso Not form.IsDisposed AndAlso form.Visible Then form.Timer1.Start()
                                           Try
                                               body()
                                           Catch ex As Exception
                                               err = ExceptionDispatchInfo.Capture(ex)
+                                          Finally
+                                              form = Wii_Game_Manager.My.MyProject.Forms.m_frmMain
+                                              If form IsNot Nothing AndAlso Not form.IsDisposed Then form.Timer1.Stop()
                                           End Try
                                       End Sub))
         If err IsNot Nothing Then err.Throw()
