@@ -110,6 +110,16 @@ Public Class MyListView
         MyBase.OnDrawSubItem(e)
     End Sub
 
+    ' Mono can leave the header under the rows of a list that was hidden; laying the list out
+    ' again when it shows puts the header back on top.
+    Protected Overrides Sub OnVisibleChanged(ByVal e As EventArgs)
+        MyBase.OnVisibleChanged(e)
+        If Me.Visible Then
+            Me.BeginUpdate()
+            Me.EndUpdate()
+        End If
+    End Sub
+
     ' The highlight colour depends on the focus, so the rows are redrawn when it changes.
     Protected Overrides Sub OnGotFocus(ByVal e As EventArgs)
         MyBase.OnGotFocus(e)

@@ -1267,11 +1267,13 @@ Partial Class frmMain
         '
         'ColumnHeader8
         '
+        Me.ColumnHeader8.Tag = "Numeric"
         Me.ColumnHeader8.Text = "Size"
         Me.ColumnHeader8.Width = 70
         '
         'ColumnHeader9
         '
+        Me.ColumnHeader9.Tag = "Numeric"
         Me.ColumnHeader9.Text = "Scrubbed Size"
         Me.ColumnHeader9.Width = 90
         '
@@ -1329,11 +1331,13 @@ Partial Class frmMain
         '
         'ColumnHeader27
         '
+        Me.ColumnHeader27.Tag = "Numeric"
         Me.ColumnHeader27.Text = "Size"
         Me.ColumnHeader27.Width = 70
         '
         'ColumnHeader28
         '
+        Me.ColumnHeader28.Tag = "Numeric"
         Me.ColumnHeader28.Text = "Scrubbed Size"
         Me.ColumnHeader28.Width = 90
         '
@@ -1382,7 +1386,7 @@ Partial Class frmMain
         'ColumnHeader7
         '
         Me.ColumnHeader7.Text = "ID"
-        Me.ColumnHeader7.Width = 70
+        Me.ColumnHeader7.Width = 60
         '
         'ColumnHeader15
         '
@@ -1392,18 +1396,18 @@ Partial Class frmMain
         'ColumnHeader21
         '
         Me.ColumnHeader21.Text = "Action"
-        Me.ColumnHeader21.Width = 120
+        Me.ColumnHeader21.Width = 130
         '
         'ColumnHeader22
         '
         Me.ColumnHeader22.Text = "Status"
-        Me.ColumnHeader22.Width = 120
+        Me.ColumnHeader22.Width = 320
         '
         'ColumnHeader16
         '
         Me.ColumnHeader16.Tag = "Date"
         Me.ColumnHeader16.Text = "Time"
-        Me.ColumnHeader16.Width = 120
+        Me.ColumnHeader16.Width = 145
         '
         'lv5
         '
@@ -1478,6 +1482,7 @@ Partial Class frmMain
         '
         'Label5
         '
+        Me.Label5.AutoSize = True
         Me.Label5.Location = New System.Drawing.Point(387, 30)
         Me.Label5.Name = "Label5"
         Me.Label5.Size = New System.Drawing.Size(55, 20)
@@ -1492,6 +1497,7 @@ Partial Class frmMain
         '
         'Label6
         '
+        Me.Label6.AutoSize = True
         Me.Label6.Location = New System.Drawing.Point(387, 55)
         Me.Label6.Name = "Label6"
         Me.Label6.Size = New System.Drawing.Size(55, 20)
@@ -1501,7 +1507,7 @@ Partial Class frmMain
         '
         Me.Label7.Location = New System.Drawing.Point(442, 55)
         Me.Label7.Name = "Label7"
-        Me.Label7.Size = New System.Drawing.Size(135, 40)
+        Me.Label7.Size = New System.Drawing.Size(115, 40)
         Me.Label7.Text = ""
         '
         'lv2
@@ -1667,6 +1673,7 @@ Partial Class frmMain
         Me.PictureBox1.Size = New System.Drawing.Size(150, 225)
         Me.PictureBox1.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
         Me.PictureBox1.TabStop = False
+        Me.PictureBox1.Visible = False
         '
         'lv3
         '

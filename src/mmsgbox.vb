@@ -6,6 +6,8 @@ Public Class mmsgbox
     Public Sub mbox(ByVal text As String, ByVal title As String)
         Label1.Text = text
         Me.Text = title
+        ' the form is reused: each prompt opens on Yes, not on the button pressed last
+        Me.ActiveControl = Button1
         Me.ShowDialog()
     End Sub
 
