@@ -237,36 +237,6 @@ Public Class AppearanceControl
             End Get
         End Property
 
-        Public Overrides ReadOnly Property ButtonSelectedHighlightBorder() As Color
-            Get
-                Return Pick(a.ButtonAppearance.SelectedAppearance.BorderHighlight, MyBase.ButtonSelectedHighlightBorder)
-            End Get
-        End Property
-
-        Public Overrides ReadOnly Property ButtonPressedBorder() As Color
-            Get
-                Return Pick(a.ButtonAppearance.PressedAppearance.Border, MyBase.ButtonPressedBorder)
-            End Get
-        End Property
-
-        Public Overrides ReadOnly Property ButtonPressedHighlightBorder() As Color
-            Get
-                Return Pick(a.ButtonAppearance.PressedAppearance.BorderHighlight, MyBase.ButtonPressedHighlightBorder)
-            End Get
-        End Property
-
-        Public Overrides ReadOnly Property ButtonCheckedHighlight() As Color
-            Get
-                Return Pick(a.ButtonAppearance.CheckedAppearance.Highlight, MyBase.ButtonCheckedHighlight)
-            End Get
-        End Property
-
-        Public Overrides ReadOnly Property ButtonCheckedHighlightBorder() As Color
-            Get
-                Return Pick(a.ButtonAppearance.CheckedAppearance.BorderHighlight, MyBase.ButtonCheckedHighlightBorder)
-            End Get
-        End Property
-
         Public Overrides ReadOnly Property CheckBackground() As Color
             Get
                 Return Pick(a.ButtonAppearance.CheckedAppearance.Background, MyBase.CheckBackground)
@@ -282,12 +252,6 @@ Public Class AppearanceControl
         Public Overrides ReadOnly Property CheckSelectedBackground() As Color
             Get
                 Return Pick(a.ButtonAppearance.CheckedAppearance.SelectedBackground, MyBase.CheckSelectedBackground)
-            End Get
-        End Property
-
-        Public Overrides ReadOnly Property GripLight() As Color
-            Get
-                Return Pick(a.GripAppearance.Light, MyBase.GripLight)
             End Get
         End Property
 
