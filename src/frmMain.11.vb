@@ -499,14 +499,14 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Passes only the first two characters of the chosen drive, e.g. "E:\" gives "E: init -f".
+    ''' Passes the chosen drive without its trailing backslash, e.g. "E:\" gives "E: init -f".
     ''' Nothing runs if wbfs_file.exe is not in the startup folder.
     ''' </summary>
     Private Sub WBFSToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles WBFSToolStripMenuItem.Click
         Populate_WBFS_Drives(1)
         select_drive.Text = langConst40
         If select_drive.ShowDialog(Me) = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
-        Dim wbfsDrive2 As String = Strings.Left(wbfsDrive, 2)
+        Dim wbfsDrive2 As String = Handle_Backslash(wbfsDrive, 0)
         If MsgBox(langConst41 & " " & wbfsDrive2 & " " & langConst42, MsgBoxStyle.YesNo, langConst43) = MsgBoxResult.Yes Then
             Dim isofilename As String = wbfsDrive2 & " init " & "-f"
             If IO.File.Exists(Handle_Backslash(Application.StartupPath, 1) & "wbfs_file.exe") Then

@@ -134,8 +134,6 @@ Partial Public Class frmMain
         ' shown.
         If select_drive.lv1.Items.Count <= 0 Then MsgBox(language.langConst07, MsgBoxStyle.Critical, language.langConst02) : Exit Sub
         If select_drive.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel Then Exit Sub
-        ' Switching to tab 0 here makes lv1 the source list in the branch below.
-        MyTabControl1.SelectedIndex = 0
         Dim Output_Options As String = Nothing
         Dim lv As Object
         If MyTabControl1.SelectedIndex = 0 Then

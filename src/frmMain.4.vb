@@ -242,7 +242,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub MoveToCreateSubdirectoriesToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MoveToCreateSubdirectoriesToolStripMenuItem1.Click
-        fbd3.Description = langConst10
+        fbd3.Description = langConst14
         If fbd3.ShowDialog() = Windows.Forms.DialogResult.Cancel Then
             Timer1.Start()
             Exit Sub

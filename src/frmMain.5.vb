@@ -73,9 +73,6 @@ Partial Public Class frmMain
             Exit Sub
         End If
 
-        ' Forcing the first tab means the branch below always picks lv1.
-        MyTabControl1.SelectedIndex = 0
-
         Dim activelv As Object
 
         If MyTabControl1.SelectedIndex = 0 Then
@@ -229,7 +226,7 @@ Partial Public Class frmMain
 
             Else
                 If (mmsgbox.dlgResult <> "notoall") And (mmsgbox.dlgResult <> "yestoall") Then
-                    mmsgbox.mbox(language.langConst00 & " " & i.SubItems(0).Text & ".iso " & language.langConst01, language.langConst02)
+                    mmsgbox.mbox(language.langConst00 & " " & i.SubItems(0).Text & "_" & i.SubItems(1).Text.Replace(" ", "_") & ".iso " & language.langConst01, language.langConst02)
                     Application.DoEvents()
                 End If
 

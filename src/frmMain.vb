@@ -197,6 +197,7 @@ Partial Public Class frmMain
             Timer1.Stop()
             lv2.Items.Clear()
             Application.Exit()
+            Exit Sub
         End If
         Process_Queue()
     End Sub
@@ -452,7 +453,7 @@ Partial Public Class frmMain
     Private Sub AccessControl2()
         If Me.InvokeRequired Then
             Dim d As New MethodInvoker(AddressOf AccessControl2)
-            Me.Invoke(d)
+            Me.BeginInvoke(d)
         Else
             ' Me.Tag = "done" is only set once the call has reached the UI thread.
             Me.Tag = "done"

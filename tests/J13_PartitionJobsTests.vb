@@ -15,8 +15,8 @@ Public Class J13_PartitionJobsTests
                    TbData.Tool(part & " init -f")
                    TbData.MakeIso(isos, "TBAE01", "Alpha")
                    TbData.MakeWbfs(wbfs, "TBBE01", "Beta")
-                   TbData.Load(".iso", Main.lv1, 0, isos)
-                   TbData.Load(".wbfs", Main.lv6, 1, wbfs)
+                   TbData.Load(".wbfs", Main.lv1, 0, wbfs)
+                   TbData.Load(".iso", Main.lv6, 1, isos)
                    TbData.Pick(Main.lv1)
                    TbData.Pick(Main.lv6)
 
@@ -26,13 +26,16 @@ Public Class J13_PartitionJobsTests
                    Assert.Contains(language.langConst07, Ui.Seen.Last())
                    Assert.Equal(0, Main.lv2.Items.Count)
 
+                   ' the .iso menu on List B queues List B's selection, not List A's
+                   TbData.ChooseDrive(part)
+                   Ui.Answer("OK")
+                   Main.AddFilesToWBFSPartitionToolStripMenuItem1.PerformClick()
+                   Assert.Equal("TBAE01", Main.lv2.Items(0).Text)
+                   Main.MyTabControl1.SelectedIndex = 0
                    TbData.ChooseDrive(part)
                    Ui.Answer("OK")
                    Main.AddFilesToWBFSPartitionToolStripMenuItem.PerformClick()
                    Assert.Equal(part, Main.wbfsDrive)
-                   TbData.ChooseDrive(part)
-                   Ui.Answer("OK")
-                   Main.AddFilesToWBFSPartitionToolStripMenuItem1.PerformClick()
                    Assert.True(TbData.RunQueue())
                    Dim ls As String = TbData.Tool(part & " ls")
                    Assert.Contains("TBAE01 : Alpha ", ls)
@@ -60,6 +63,13 @@ Public Class J13_PartitionJobsTests
                    TbData.Click(Main.NoSplitToolStripMenuItem3, out)
                    TbData.Click(Main.Gb32kSplitToolStripMenuItem4, out)
 
+                   ' the transfer takes List B's selection (TBAE01) while List A's is TBBE01
+                   TbData.ChooseDrive(part)
+                   Ui.Answer("OK")
+                   Main.MyTabControl1.SelectedIndex = 1
+                   Main.OpenWBFSPartitionListBToolStripMenuItem.PerformClick()
+                   TbData.Pick(Main.lv6, "TBAE01")
+                   TbData.Pick(Main.lv1, "TBBE01")
                    ' a transfer to the game's own partition is refused
                    TbData.ChooseDrive(part)
                    Ui.Answer("OK", "OK")
@@ -68,12 +78,16 @@ Public Class J13_PartitionJobsTests
                    TbData.ChooseDrive(part2)
                    Ui.Answer("OK")
                    Main.TransferToAnotherWBFSPartitionToolStripMenuItem.PerformClick()
+                   Main.MyTabControl1.SelectedIndex = 0
+                   TbData.Pick(Main.lv1, "TBAE01")
                    TbData.Click(Main.DeleteToolStripMenuItem2, Nothing, "Yes")
                    Assert.True(TbData.RunQueue())
 
                    Assert.Equal("TBAE01.iso|TBAE01.wbfs|TBAE01_Alpha.txt|TBAE01_Alpha/TBAE01.wbfs|TBAE01_Alpha/TBAE01_Alpha.iso|TBAE01_Alpha/TBAE01_Alpha.txt", TbData.Files(out))
                    Assert.True(Check_Magic(Path.Combine(out, "TBAE01.iso"), Nothing, "iso"))
-                   Assert.Contains("TBAE01 : Alpha", TbData.Tool(part2 & " ls"))
+                   Dim ls2 As String = TbData.Tool(part2 & " ls")
+                   Assert.Contains("TBAE01 : Alpha", ls2)
+                   Assert.DoesNotContain("TBBE01", ls2)
                    Dim ls As String = TbData.Tool(part & " ls")
                    Assert.DoesNotContain("TBAE01", ls)
                    Assert.Contains("TBBE01", ls)

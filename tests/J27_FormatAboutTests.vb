@@ -18,17 +18,15 @@ Public Class J27_FormatAboutTests
     End Sub
 
     Private Shared Sub Wbfs()
-        ' The handler passes the drive's first two characters: a two-letter folder beside the program.
-        Dim drive As String = Path.Combine(AppDir, "tw")
-        If Directory.Exists(drive) Then Directory.Delete(drive, True)
+        Dim drive As String = TcUi.Temp()
         TcUi.Shown()
         Dim n0 As Integer = TcUi.Texts.Count
-        TcUi.OnModal(Pick("tw\"), TcUi.Press("Yes"), TcUi.Press("OK"))
+        TcUi.OnModal(Pick(drive & "\"), TcUi.Press("Yes"), TcUi.Press("OK"))
         Main.WBFSToolStripMenuItem.PerformClick()
         Assert.True(File.Exists(Path.Combine(drive, "wbfs_partition")))
         Directory.Delete(drive, True)
-        Assert.Contains(language.langConst41 & " tw " & language.langConst42, TcUi.Texts(n0 + 1))
-        Assert.Contains(language.langConst41 & " tw " & language.langConst44, TcUi.Texts(n0 + 2))
+        Assert.Contains(language.langConst41 & " " & drive & " " & language.langConst42, TcUi.Texts(n0 + 1))
+        Assert.Contains(language.langConst41 & " " & drive & " " & language.langConst44, TcUi.Texts(n0 + 2))
     End Sub
 
     Private Shared Sub Fat32()

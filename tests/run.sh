@@ -10,11 +10,17 @@ export WIITDB_ROOT=$PWD/$out/wiitdb_root PORT=${PORT:-18080}
 mkdir -p "$WIITDB_ROOT"
 mono stubs/wiitdb/bin/Debug/net48/wiitdb.exe $PORT "$WIITDB_ROOT" &
 server=$!
-trap 'kill $server' EXIT
 cd $out
-export MONO_IOMAP=all http_proxy=http://127.0.0.1:$PORT/ LD_LIBRARY_PATH=.
+# Xvfb takes a free display itself and writes its number once it accepts connections
+rm -f xvfb.display
+Xvfb -displayfd 3 -screen 0 1024x768x24 -nolisten tcp 3>xvfb.display 2>xvfb.log &
+xvfb=$!
+trap 'kill $server $xvfb' EXIT
+for i in $(seq 300); do [ -s xvfb.display ] && break; sleep 0.1; done
+[ -s xvfb.display ] || { cat xvfb.log; echo "Xvfb did not start"; exit 1; }
+export DISPLAY=:$(cat xvfb.display) MONO_IOMAP=all http_proxy=http://127.0.0.1:$PORT/ LD_LIBRARY_PATH=.
 set +e
-timeout 1500 xvfb-run -a -s "-screen 0 1024x768x24" mono xunit.console.exe WiiGameManager.Tests.dll -parallel none -noshadow -xml results.xml
+timeout 1500 mono xunit.console.exe WiiGameManager.Tests.dll -parallel none -noshadow -xml results.xml
 rc=$?
 python3 -c "import xml.etree.ElementTree as E;a=E.parse('results.xml').getroot().find('assembly');print(a.get('passed'),'passed,',a.get('failed'),'failed')" || true
 exit $rc
