@@ -226,7 +226,7 @@ Partial Public Class frmMain
 
             Else
                 If (mmsgbox.dlgResult <> "notoall") And (mmsgbox.dlgResult <> "yestoall") Then
-                    mmsgbox.mbox(language.langConst00 & " " & i.SubItems(0).Text & "_" & i.SubItems(1).Text.Replace(" ", "_") & ".iso " & language.langConst01, language.langConst02)
+                    mmsgbox.mbox(language.langConst00 & " " & strDestination.Substring(strisopath.Length) & ".iso " & language.langConst01, language.langConst02)
                     Application.DoEvents()
                 End If
 
