@@ -255,6 +255,7 @@ Module AddFilesToListview
                     frmMain.lv4.Items.Add(New ListViewItem(New String() {gameID, FileName, "wbfs_file reports an error with this file", _
                     "Corrupt File", CStr(Now)}))
 
+                    Progress.ProgressBar1.Value += 1
                     Continue For
 
                 End Try
@@ -462,7 +463,7 @@ Module AddFilesToListview
                 '++ Add Game Partition Information ++
 
                 lvNum.Items.Add(New ListViewItem(New String() {gameID, gameName, gameSize & " GB", gameSize & " GB", "WBFS", GM_Region, _
-                 frmMain.wbfsDrive, Nothing, Nothing, frmMain.IndexCount}))
+                 frmMain.wbfsDrive, Nothing, Notes, frmMain.IndexCount}))
 
             ElseIf (sDriveCol(x) <> Nothing) And (sDriveCol(x).Length > 5) And (Left(sDriveCol(x), 10) = "wbfs total") Then
 

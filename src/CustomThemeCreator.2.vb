@@ -35,93 +35,98 @@ Partial Public Class CustomThemeCreator
                 Dim asplit As String = Nothing
                 ' Unknown keys are ignored. If a key repeats, the later line wins because each
                 ' case simply overwrites the property.
-                Select Case split(0)
-                    Case "btnchkborder"
-                        TestMenuAppearance.ButtonAppearance.SelectedAppearance.Border = Check_Trans2(split(1))
-                    Case "btnchkbackground"
-                        TestMenuAppearance.ButtonAppearance.CheckedAppearance.Background = Check_Trans2(split(1))
-                    Case "btnchkprsbackground"
-                        TestMenuAppearance.ButtonAppearance.CheckedAppearance.PressedBackground = Check_Trans2(split(1))
-                    Case "btnchkselbackground"
-                        TestMenuAppearance.ButtonAppearance.CheckedAppearance.SelectedBackground = Check_Trans2(split(1))
-                    Case "chkgradbegin"
-                        TestMenuAppearance.ImageMarginAppearance.Normal.GradientBegin = Check_Trans2(split(1))
-                    Case "chkgradend"
-                        TestMenuAppearance.ImageMarginAppearance.Normal.GradientEnd = Check_Trans2(split(1))
-                    Case "chkgradmid"
-                        TestMenuAppearance.ImageMarginAppearance.Normal.GradientMiddle = Check_Trans2(split(1))
-                    Case "mnubackground"
-                        TestMenu.BackColor = Check_Trans2(split(1))
-                    Case "mnuforeground"
-                        TestMenu.ForeColor = Check_Trans2(split(1))
-                        ' The foreground colour is also passed to each top-level menu item as well
-                        ' as the menu itself.
-                        For Each i As Object In TestMenu.Items
-                            search(i, Check_Trans2(split(1)))
-                        Next
-                    Case "mnuitemborder"
-                        TestMenuAppearance.MenuItemAppearance.Border = Check_Trans2(split(1))
-                    Case "mnuitemselborder"
-                        TestMenuAppearance.MenuStripAppearance.Border = Check_Trans2(split(1))
-                    Case "mnuitemprsgradbegin"
-                        TestMenuAppearance.MenuItemAppearance.PressedGradientBegin = Check_Trans2(split(1))
-                    Case "mnuitemprsgradend"
-                        TestMenuAppearance.MenuItemAppearance.PressedGradientEnd = Check_Trans2(split(1))
-                    Case "mnuitemselgradbegin"
-                        TestMenuAppearance.MenuItemAppearance.SelectedGradientBegin = Check_Trans2(split(1))
-                    Case "mnuitemselgradend"
-                        TestMenuAppearance.MenuItemAppearance.SelectedGradientEnd = Check_Trans2(split(1))
-                    Case "drdownbackground"
-                        TestMenuAppearance.ToolStripAppearance.DropDownBackground = Check_Trans2(split(1))
-                    Case "drdownseperator"
-                        TestMenuAppearance.SeparatorAppearance.Dark = Check_Trans2(split(1))
-                    Case "drdownhighlight"
-                        TestMenuAppearance.MenuItemAppearance.Selected = Check_Trans2(split(1))
-                    Case "tabselbackground"
-                        MyTabControl1.HeaderSelectedBackColor = Check_Trans2(split(1))
-                    Case "tabunselbackground"
-                        MyTabControl1.HeaderBackColor = Check_Trans2(split(1))
-                    Case "tabselforeground"
-                        MyTabControl1.HeaderSelectedForeColor = Check_Trans2(split(1))
-                    Case "tabunselforeground"
-                        MyTabControl1.HeaderForeColor = Check_Trans2(split(1))
-                    Case "lvbackground"
-                        MyListView1.BackColor = Check_Trans2(split(1))
-                        MyListView2.BackColor = Check_Trans2(split(1))
-                    Case "lvforeground"
-                        MyListView1.ForeColor = Check_Trans2(split(1))
-                        MyListView2.ForeColor = Check_Trans2(split(1))
-                    Case "lvgridlines"
-                        MyListView1.GridLineColor = Check_Trans2(split(1))
-                        MyListView2.GridLineColor = Check_Trans2(split(1))
-                    Case "lvhighlight"
-                        MyListView1.ItemHighlightColor = Check_Trans2(split(1))
-                        MyListView2.ItemHighlightColor = Check_Trans2(split(1))
-                    Case "frmbackground"
-                        BackColor = Check_Trans2(split(1))
-                    Case "frmimage"
-                        ' "false" means the theme has no image. The image already shown is then
-                        ' left in place rather than cleared.
-                        If Not split(1) = "false" Then
-                            ' ImageFromFile throws if the file is missing or not an image.
-                            BackgroundImage = ImageFromFile(Handle_Backslash(dir, 1) & split(1))
-                            ofd1.FileName = Handle_Backslash(dir, 1) & split(1)
-                        End If
-                    Case "ssbackground"
-                        StatusStrip1.BackColor = Check_Trans2(split(1))
-                    Case "ssforeground"
-                        StatusStrip1.ForeColor = Check_Trans2(split(1))
-                    Case "sslocation"
-                        If Not split(1) = "false" Then
-                            ToolStripStatusLabel1.Image = ImageFromFile(Handle_Backslash(dir, 1) & split(1))
-                            ofd2.FileName = Handle_Backslash(dir, 1) & split(1)
-                        End If
-                    Case "sstotalgames"
-                        If Not split(1) = "false" Then
-                            ToolStripStatusLabel2.Image = ImageFromFile(Handle_Backslash(dir, 1) & split(1))
-                            ofd3.FileName = Handle_Backslash(dir, 1) & split(1)
-                        End If
-                End Select
+                ' A line that fails (an image missing or not an image, say) is skipped, and the
+                ' rest still apply.
+                Try
+                    Select Case split(0)
+                        Case "btnchkborder"
+                            TestMenuAppearance.ButtonAppearance.SelectedAppearance.Border = Check_Trans2(split(1))
+                        Case "btnchkbackground"
+                            TestMenuAppearance.ButtonAppearance.CheckedAppearance.Background = Check_Trans2(split(1))
+                        Case "btnchkprsbackground"
+                            TestMenuAppearance.ButtonAppearance.CheckedAppearance.PressedBackground = Check_Trans2(split(1))
+                        Case "btnchkselbackground"
+                            TestMenuAppearance.ButtonAppearance.CheckedAppearance.SelectedBackground = Check_Trans2(split(1))
+                        Case "chkgradbegin"
+                            TestMenuAppearance.ImageMarginAppearance.Normal.GradientBegin = Check_Trans2(split(1))
+                        Case "chkgradend"
+                            TestMenuAppearance.ImageMarginAppearance.Normal.GradientEnd = Check_Trans2(split(1))
+                        Case "chkgradmid"
+                            TestMenuAppearance.ImageMarginAppearance.Normal.GradientMiddle = Check_Trans2(split(1))
+                        Case "mnubackground"
+                            TestMenu.BackColor = Check_Trans2(split(1))
+                        Case "mnuforeground"
+                            TestMenu.ForeColor = Check_Trans2(split(1))
+                            ' The foreground colour is also passed to each top-level menu item as well
+                            ' as the menu itself.
+                            For Each i As Object In TestMenu.Items
+                                search(i, Check_Trans2(split(1)))
+                            Next
+                        Case "mnuitemborder"
+                            TestMenuAppearance.MenuItemAppearance.Border = Check_Trans2(split(1))
+                        Case "mnuitemselborder"
+                            TestMenuAppearance.MenuStripAppearance.Border = Check_Trans2(split(1))
+                        Case "mnuitemprsgradbegin"
+                            TestMenuAppearance.MenuItemAppearance.PressedGradientBegin = Check_Trans2(split(1))
+                        Case "mnuitemprsgradend"
+                            TestMenuAppearance.MenuItemAppearance.PressedGradientEnd = Check_Trans2(split(1))
+                        Case "mnuitemselgradbegin"
+                            TestMenuAppearance.MenuItemAppearance.SelectedGradientBegin = Check_Trans2(split(1))
+                        Case "mnuitemselgradend"
+                            TestMenuAppearance.MenuItemAppearance.SelectedGradientEnd = Check_Trans2(split(1))
+                        Case "drdownbackground"
+                            TestMenuAppearance.ToolStripAppearance.DropDownBackground = Check_Trans2(split(1))
+                        Case "drdownseperator"
+                            TestMenuAppearance.SeparatorAppearance.Dark = Check_Trans2(split(1))
+                        Case "drdownhighlight"
+                            TestMenuAppearance.MenuItemAppearance.Selected = Check_Trans2(split(1))
+                        Case "tabselbackground"
+                            MyTabControl1.HeaderSelectedBackColor = Check_Trans2(split(1))
+                        Case "tabunselbackground"
+                            MyTabControl1.HeaderBackColor = Check_Trans2(split(1))
+                        Case "tabselforeground"
+                            MyTabControl1.HeaderSelectedForeColor = Check_Trans2(split(1))
+                        Case "tabunselforeground"
+                            MyTabControl1.HeaderForeColor = Check_Trans2(split(1))
+                        Case "lvbackground"
+                            MyListView1.BackColor = Check_Trans2(split(1))
+                            MyListView2.BackColor = Check_Trans2(split(1))
+                        Case "lvforeground"
+                            MyListView1.ForeColor = Check_Trans2(split(1))
+                            MyListView2.ForeColor = Check_Trans2(split(1))
+                        Case "lvgridlines"
+                            MyListView1.GridLineColor = Check_Trans2(split(1))
+                            MyListView2.GridLineColor = Check_Trans2(split(1))
+                        Case "lvhighlight"
+                            MyListView1.ItemHighlightColor = Check_Trans2(split(1))
+                            MyListView2.ItemHighlightColor = Check_Trans2(split(1))
+                        Case "frmbackground"
+                            BackColor = Check_Trans2(split(1))
+                        Case "frmimage"
+                            ' "false" means the theme has no image. The image already shown is then
+                            ' left in place rather than cleared.
+                            If Not split(1) = "false" Then
+                                ' ImageFromFile throws if the file is missing or not an image.
+                                BackgroundImage = ImageFromFile(Handle_Backslash(dir, 1) & split(1))
+                                ofd1.FileName = Handle_Backslash(dir, 1) & split(1)
+                            End If
+                        Case "ssbackground"
+                            StatusStrip1.BackColor = Check_Trans2(split(1))
+                        Case "ssforeground"
+                            StatusStrip1.ForeColor = Check_Trans2(split(1))
+                        Case "sslocation"
+                            If Not split(1) = "false" Then
+                                ToolStripStatusLabel1.Image = ImageFromFile(Handle_Backslash(dir, 1) & split(1))
+                                ofd2.FileName = Handle_Backslash(dir, 1) & split(1)
+                            End If
+                        Case "sstotalgames"
+                            If Not split(1) = "false" Then
+                                ToolStripStatusLabel2.Image = ImageFromFile(Handle_Backslash(dir, 1) & split(1))
+                                ofd3.FileName = Handle_Backslash(dir, 1) & split(1)
+                            End If
+                    End Select
+                Catch
+                End Try
             End If
         End While
         x.Close()

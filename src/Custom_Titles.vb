@@ -29,10 +29,10 @@ Public Class Custom_Titles
         TextBox1.Text = Nothing
         TextBox2.Text = Nothing
         ListView1.Items.Clear()
-        If IO.File.Exists("custom_titles.txt") Then
+        If IO.File.Exists(Handle_Backslash(Application.StartupPath, 1) & "custom_titles.txt") Then
             Dim FirstString As String
             Dim SecondString As String
-            Dim filein As String = "custom_titles.txt"
+            Dim filein As String = Handle_Backslash(Application.StartupPath, 1) & "custom_titles.txt"
             Dim fileReader As New System.IO.StreamReader(filein)
             Dim InputLine As String
             InputLine = ""

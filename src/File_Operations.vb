@@ -58,6 +58,7 @@ Module File_Operations
             gmTitle = System.Text.Encoding.ASCII.GetString(bytRead2)
             Return True
         Catch ex As Exception
+            fs.Close()
             Return False
         End Try
     End Function
@@ -182,18 +183,19 @@ Module File_Operations
         Try
             ' Here the open is inside the Try, so a missing file returns False instead of
             ' throwing.
-            Dim fs As New FileStream(fName, FileMode.Open)
-            If gmType = "iso" Then
-                iStart = &H4FFFC
-            ElseIf gmType = "wbfs" Then
-                ' The wbfs offset is the iso offset plus &H200000.
-                iStart = &H24FFFC
-            End If
-            fs.Seek(iStart, SeekOrigin.Begin)
-            For index As Integer = 0 To 3
-                bytRead(index) = CByte(fs.ReadByte)
-            Next index
-            fs.Close()
+            Using fs As New FileStream(fName, FileMode.Open)
+                If gmType = "iso" Then
+                    iStart = &H4FFFC
+                ElseIf gmType = "wbfs" Then
+                    ' The wbfs offset is the iso offset plus &H200000.
+                    iStart = &H24FFFC
+                End If
+                fs.Seek(iStart, SeekOrigin.Begin)
+                For index As Integer = 0 To 3
+                    bytRead(index) = CByte(fs.ReadByte)
+                Next index
+                fs.Close()
+            End Using
             ' BitConverter writes upper-case hex pairs joined by dashes, which is the form the
             ' comparison needs.
             rettext = BitConverter.ToString(bytRead)
@@ -240,11 +242,14 @@ Module File_Operations
     End Function
 
     Public WithEvents fileDownloader As System.Net.WebClient
+    Private downloadDone As Boolean = True
+    Private downloadError As Exception
     Public Sub InitiateDownload(ByVal remoteUrl As String, ByVal localFilePath As String)
         If fileDownloader Is Nothing Then
             fileDownloader = New WebClient
         End If
 
+        downloadDone = False
         fileDownloader.DownloadFileAsync(New Uri(remoteUrl), localFilePath)
 
     End Sub
@@ -270,7 +275,18 @@ Module File_Operations
     Handles fileDownloader.DownloadFileCompleted
 
         frmMain.ToolStripStatusLabel10.Text = Nothing
+        downloadError = e.Error
+        downloadDone = True
     End Sub
+
+    ' The log status of the last download, once its completion has arrived (IsBusy ends before it).
+    Private Function Download_Result() As String
+        While Not downloadDone
+            Application.DoEvents()
+        End While
+        If downloadError Is Nothing Then Return "Success"
+        Return "Error - " & downloadError.Message
+    End Function
 
     Public Sub Download_Covers(ByVal gmID As String, ByVal CoverType As Integer, ByVal gmName As String)
         Dim mypath As String = ""
@@ -299,7 +315,7 @@ Module File_Operations
                     While fileDownloader.IsBusy
                         Application.DoEvents()
                     End While
-                    frmMain.lv4.Items.Add(New ListViewItem(New String() {gmID, gmName, "Download Flat Cover", "Success", CStr(Now)}))
+                    frmMain.lv4.Items.Add(New ListViewItem(New String() {gmID, gmName, "Download Flat Cover", Download_Result(), CStr(Now)}))
                     frmMain.lv2.Items(0).Remove()
                 Else
                     frmMain.lv4.Items.Add(New ListViewItem(New String() {gmID, gmName, "Download Flat Cover", "Not Found", CStr(Now)}))
@@ -324,7 +340,7 @@ Module File_Operations
                     While fileDownloader.IsBusy
                         Application.DoEvents()
                     End While
-                    frmMain.lv4.Items.Add(New ListViewItem(New String() {gmID, gmName, "Download 3d Cover", "Success", CStr(Now)}))
+                    frmMain.lv4.Items.Add(New ListViewItem(New String() {gmID, gmName, "Download 3d Cover", Download_Result(), CStr(Now)}))
                     frmMain.lv2.Items(0).Remove()
                 Else
                     frmMain.lv4.Items.Add(New ListViewItem(New String() {gmID, gmName, "Download 3d Cover", "Not Found", CStr(Now)}))
@@ -358,7 +374,7 @@ Module File_Operations
                     While fileDownloader.IsBusy
                         Application.DoEvents()
                     End While
-                    frmMain.lv4.Items.Add(New ListViewItem(New String() {gmID, gmName, "Download Disc Cover", "Success", CStr(Now)}))
+                    frmMain.lv4.Items.Add(New ListViewItem(New String() {gmID, gmName, "Download Disc Cover", Download_Result(), CStr(Now)}))
                     frmMain.lv2.Items(0).Remove()
                 Else
                     ' The second disc folder is tried only when the preferred one reports nothing,
@@ -371,7 +387,7 @@ Module File_Operations
                         While fileDownloader.IsBusy
                             Application.DoEvents()
                         End While
-                        frmMain.lv4.Items.Add(New ListViewItem(New String() {gmID, gmName, "Download Disc Cover", "Success", CStr(Now)}))
+                        frmMain.lv4.Items.Add(New ListViewItem(New String() {gmID, gmName, "Download Disc Cover", Download_Result(), CStr(Now)}))
                         frmMain.lv2.Items(0).Remove()
                     Else
                         frmMain.lv4.Items.Add(New ListViewItem(New String() {gmID, gmName, "Download Disc Cover", "Not Found", CStr(Now)}))
@@ -403,7 +419,7 @@ Module File_Operations
                     While fileDownloader.IsBusy
                         Application.DoEvents()
                     End While
-                    frmMain.lv4.Items.Add(New ListViewItem(New String() {gmID, gmName, "Download Full Cover", "Success", CStr(Now)}))
+                    frmMain.lv4.Items.Add(New ListViewItem(New String() {gmID, gmName, "Download Full Cover", Download_Result(), CStr(Now)}))
                     frmMain.lv2.Items(0).Remove()
                 Else
                     frmMain.lv4.Items.Add(New ListViewItem(New String() {gmID, gmName, "Download Full Cover", "Not Found", CStr(Now)}))
@@ -426,13 +442,16 @@ Module File_Operations
             ' A missing Content-Length header gives -1, so such responses count as not found, as
             ' does any exception, including the WebException raised for an error status.
             If srcResponse.ContentLength > 1 Then
+                srcResponse.Close()
                 srcRequest.Abort()
                 Return True
             Else
+                srcResponse.Close()
                 srcRequest.Abort()
                 Return False
             End If
         Catch ex As Exception
+            If TypeOf ex Is WebException AndAlso CType(ex, WebException).Response IsNot Nothing Then CType(ex, WebException).Response.Close()
             Return False
         End Try
 
@@ -620,8 +639,9 @@ errhand:
     ByVal dwCallbackReason As Integer, ByVal hSourceFile As Integer, _
     ByVal hDestinationFile As Integer, ByVal lpData As Integer) As Integer
 
-        ' Worked example: 300 of 1200 bytes gives 25. With no Return statement the function yields
-        ' 0, which CopyFileEx reads as PROGRESS_CONTINUE, so the copy always keeps going.
+        ' Worked example: 300 of 1200 bytes gives 25. Both ways out yield 0, which CopyFileEx
+        ' reads as PROGRESS_CONTINUE, so the copy always keeps going. An empty file has no percent.
+        If totalFileSize = 0 Then Return 0
         frmMain.tspb1.Value = Convert.ToInt32(totalBytesTransferred / totalFileSize * 100)
         frmMain.curPercent = CStr(Convert.ToInt32((totalBytesTransferred / totalFileSize) * 100))
         frmMain.lv2.Items(0).SubItems(2).Text = "Processing - " & frmMain.curPercent & "%"

@@ -6,6 +6,9 @@ Module ListviewRoutines
     ''' leaving the boxes as they were at that point.
     ''' </summary>
     Public Sub Populate_Picturebox(ByVal lvNum)
+        ' The covers shown before this call, released below once another image replaces them.
+        Dim boxes() As PictureBox = {frmMain.PictureBox1, Covers_Display.PictureBox1, Covers_Display.PictureBox2, Covers_Display.PictureBox3, Covers_Display.PictureBox4}
+        Dim oldImages() As Image = Array.ConvertAll(boxes, Function(b) b.Image)
         Try
             Dim lvi As ListViewItem
             Dim DownloadLocation As String
@@ -102,6 +105,10 @@ Module ListviewRoutines
                 frmMain.PictureBox1.Padding = New Padding(0, cover_padding, 0, 0)
             End If
         Catch
+        Finally
+            For i As Integer = 0 To boxes.Length - 1
+                If oldImages(i) IsNot Nothing AndAlso boxes(i).Image IsNot oldImages(i) Then oldImages(i).Dispose()
+            Next
         End Try
     End Sub
 

@@ -62,9 +62,9 @@ Module Settings
         Try
             'VERSION CHECKER
             mySettings = mySettingsFile.GetKeys("Version")
-            ' Only the first key of the Version section is compared, and only to show a notice. If
-            ' that section is empty, the index throws and the catch below skips every setting.
-            If Not mySettings(0).value = vers Then
+            ' Only the first key of the Version section is compared, and only to show a notice; an
+            ' empty section shows none.
+            If mySettings.Count > 0 AndAlso Not mySettings(0).value = vers Then
                 MsgBox("Settings File is version " & mySettings(0).value & vbCrLf & "It will be converted to version " & vers, MsgBoxStyle.Information, "Information")
             End If
 
@@ -74,50 +74,53 @@ Module Settings
 
                 ' Key names match without regard to case. Unknown keys are ignored, and a repeated
                 ' key overrides the earlier one.
-                Select Case mySettings(j).name.ToString.ToLower
-                    Case "recurse"
-                        myset_recurse = Common_Functions.isTrue(mySettings(j).value)
-                    Case "flat_location"
-                        myset_flat_location = mySettings(j).value
-                    Case "3d_location"
-                        myset_3d_location = mySettings(j).value
-                    Case "disc_location"
-                        myset_disc_location = mySettings(j).value
-                    Case "full_location"
-                        myset_full_location = mySettings(j).value
-                    Case "theme"
-                        myset_theme = mySettings(j).value
-                    Case "titles_language"
-                        myset_titles_language = mySettings(j).value
-                    Case "cover_display"
-                        myset_cover_display = mySettings(j).value
-                    Case "disc_download"
-                        ' Option Strict Off turns the text into an Integer here. Non-numeric text
-                        ' throws and ends the loop, so later keys keep their current values.
-                        myset_disc_download = mySettings(j).value
-                    Case "full_download"
-                        myset_full_download = mySettings(j).value
-                    Case "copy_option"
-                        myset_copy_option = mySettings(j).value
-                    Case "force_wbfs"
-                        myset_force_wbfs = Common_Functions.isTrue(mySettings(j).value)
-                    Case "lastpath"
-                        myset_lastpath = mySettings(j).value
-                    Case "default_path"
-                        myset_default_path = mySettings(j).value
-                    Case "sizex"
-                        myset_sizex = mySettings(j).value
-                    Case "sizey"
-                        myset_sizey = mySettings(j).value
-                    Case "left"
-                        myset_left = mySettings(j).value
-                    Case "top"
-                        myset_top = mySettings(j).value
-                    Case "savesize"
-                        myset_savesize = Common_Functions.isTrue(mySettings(j).value)
-                    Case "program_language"
-                        myset_program_language = mySettings(j).value
-                End Select
+                Try
+                    Select Case mySettings(j).name.ToString.ToLower
+                        Case "recurse"
+                            myset_recurse = Common_Functions.isTrue(mySettings(j).value)
+                        Case "flat_location"
+                            myset_flat_location = mySettings(j).value
+                        Case "3d_location"
+                            myset_3d_location = mySettings(j).value
+                        Case "disc_location"
+                            myset_disc_location = mySettings(j).value
+                        Case "full_location"
+                            myset_full_location = mySettings(j).value
+                        Case "theme"
+                            myset_theme = mySettings(j).value
+                        Case "titles_language"
+                            myset_titles_language = mySettings(j).value
+                        Case "cover_display"
+                            myset_cover_display = mySettings(j).value
+                        Case "disc_download"
+                            ' Option Strict Off turns the text into an Integer here. Non-numeric text
+                            ' throws, and only that key keeps its current value.
+                            myset_disc_download = mySettings(j).value
+                        Case "full_download"
+                            myset_full_download = mySettings(j).value
+                        Case "copy_option"
+                            myset_copy_option = mySettings(j).value
+                        Case "force_wbfs"
+                            myset_force_wbfs = Common_Functions.isTrue(mySettings(j).value)
+                        Case "lastpath"
+                            myset_lastpath = mySettings(j).value
+                        Case "default_path"
+                            myset_default_path = mySettings(j).value
+                        Case "sizex"
+                            myset_sizex = mySettings(j).value
+                        Case "sizey"
+                            myset_sizey = mySettings(j).value
+                        Case "left"
+                            myset_left = mySettings(j).value
+                        Case "top"
+                            myset_top = mySettings(j).value
+                        Case "savesize"
+                            myset_savesize = Common_Functions.isTrue(mySettings(j).value)
+                        Case "program_language"
+                            myset_program_language = mySettings(j).value
+                    End Select
+                Catch
+                End Try
             Next
         Catch
         End Try

@@ -54,178 +54,183 @@ Module Theme_Options
                 prop = Nothing
                 ' Unknown keys fall through and are ignored. Keys are applied in file order, so a
                 ' repeated key ends with its last value.
-                Select Case tmparray(0)
-                    Case Is = "btnchkborder"
-                        ' Each main-menu colour is written twice, once to the live menu and once
-                        ' to CustomThemeCreator's copy. Both must stay in step when keys are
-                        ' added.
-                        frmMain.mainMenu.ButtonAppearance.SelectedAppearance.Border = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        CustomThemeCreator.MainMenuAppearance.ButtonAppearance.SelectedAppearance.Border = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                    Case Is = "btnchkbackground"
-                        frmMain.mainMenu.ButtonAppearance.CheckedAppearance.Background = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        CustomThemeCreator.MainMenuAppearance.ButtonAppearance.CheckedAppearance.Background = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                    Case Is = "btnchkprsbackground"
-                        frmMain.mainMenu.ButtonAppearance.CheckedAppearance.PressedBackground = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        CustomThemeCreator.MainMenuAppearance.ButtonAppearance.CheckedAppearance.PressedBackground = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                    Case Is = "btnchkselbackground"
-                        frmMain.mainMenu.ButtonAppearance.CheckedAppearance.SelectedBackground = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        CustomThemeCreator.MainMenuAppearance.ButtonAppearance.CheckedAppearance.SelectedBackground = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                    Case Is = "chkgradbegin"
-                        frmMain.mainMenu.ImageMarginAppearance.Normal.GradientBegin = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        CustomThemeCreator.MainMenuAppearance.ImageMarginAppearance.Normal.GradientBegin = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                    Case Is = "chkgradend"
-                        frmMain.mainMenu.ImageMarginAppearance.Normal.GradientEnd = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        CustomThemeCreator.MainMenuAppearance.ImageMarginAppearance.Normal.GradientEnd = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                    Case Is = "chkgradmid"
-                        frmMain.mainMenu.ImageMarginAppearance.Normal.GradientMiddle = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        CustomThemeCreator.MainMenuAppearance.ImageMarginAppearance.Normal.GradientMiddle = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                    Case Is = "mnubackground"
-                        frmMain.MenuStrip1.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        CustomThemeCreator.MainMenu.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                    Case Is = "mnuforeground"
-                        frmMain.MenuStrip1.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        CustomThemeCreator.MainMenu.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                    Case Is = "mnuitemborder"
-                        frmMain.mainMenu.MenuItemAppearance.Border = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        CustomThemeCreator.MainMenuAppearance.MenuItemAppearance.Border = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                    Case Is = "mnuitemselborder"
-                        frmMain.mainMenu.MenuStripAppearance.Border = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        CustomThemeCreator.MainMenuAppearance.MenuStripAppearance.Border = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                    Case Is = "mnuitemprsgradbegin"
-                        frmMain.mainMenu.MenuItemAppearance.PressedGradientBegin = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        CustomThemeCreator.MainMenuAppearance.MenuItemAppearance.PressedGradientBegin = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                    Case Is = "mnuitemprsgradend"
-                        frmMain.mainMenu.MenuItemAppearance.PressedGradientEnd = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        CustomThemeCreator.MainMenuAppearance.MenuItemAppearance.PressedGradientEnd = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                    Case Is = "mnuitemprsgradmiddle"
-                        frmMain.mainMenu.MenuItemAppearance.PressedGradientMiddle = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        CustomThemeCreator.MainMenuAppearance.MenuItemAppearance.PressedGradientMiddle = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                    Case Is = "mnuitemselgradbegin"
-                        frmMain.mainMenu.MenuItemAppearance.SelectedGradientBegin = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        CustomThemeCreator.MainMenuAppearance.MenuItemAppearance.SelectedGradientBegin = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                    Case Is = "mnuitemselgradend"
-                        frmMain.mainMenu.MenuItemAppearance.SelectedGradientEnd = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        CustomThemeCreator.MainMenuAppearance.MenuItemAppearance.SelectedGradientEnd = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                    Case Is = "drdownbackground"
-                        frmMain.mainMenu.ToolStripAppearance.DropDownBackground = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        CustomThemeCreator.MainMenuAppearance.ToolStripAppearance.DropDownBackground = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                    Case Is = "drdownseperator"
-                        frmMain.mainMenu.SeparatorAppearance.Dark = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        CustomThemeCreator.MainMenuAppearance.SeparatorAppearance.Dark = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                    Case Is = "drdownhighlight"
-                        frmMain.mainMenu.MenuItemAppearance.Selected = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        CustomThemeCreator.MainMenuAppearance.MenuItemAppearance.Selected = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                    Case Is = "tabselbackground"
-                        frmMain.MyTabControl1.HeaderSelectedBackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        ' The selected-tab colour also drives the About box OK button and the
-                        ' Progress form background.
-                        AboutBox1.OKButton.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        Progress.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                    Case Is = "tabunselbackground"
-                        frmMain.MyTabControl1.HeaderBackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                    Case Is = "tabselforeground"
-                        frmMain.MyTabControl1.HeaderSelectedForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                    Case Is = "tabunselforeground"
-                        frmMain.MyTabControl1.HeaderForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                    Case Is = "lvbackground"
-                        frmMain.lv1.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.lv2.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.lv4.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.lv5.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.lv6.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        ' The list background colour is shared by the panel, the rich text box,
-                        ' both status strips, the drive picker and the Custom_Titles form.
-                        frmMain.Panel1.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        select_drive.lv1.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        AboutBox1.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        AboutBox1.TextBoxDescription.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        Custom_Titles.ListView1.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        Custom_Titles.TextBox1.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        Custom_Titles.TextBox2.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.rtb1.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.StatusStrip1.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.StatusStrip2.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                    Case Is = "lvforeground"
-                        frmMain.lv1.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.lv2.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.lv4.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.lv5.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.lv6.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.rtb1.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.Label2.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.Label5.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.Label6.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.Label1.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.Label7.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        select_drive.lv1.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        AboutBox1.LabelCopyright.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        AboutBox1.LabelProductName.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        AboutBox1.LabelVersion.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        AboutBox1.TextBoxDescription.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        AboutBox1.OKButton.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        Progress.Label1.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        Custom_Titles.ListView1.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        Custom_Titles.TextBox1.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        Custom_Titles.TextBox2.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        Custom_Titles.Label1.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        Custom_Titles.Label2.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        Custom_Titles.Label3.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        Custom_Titles.Label4.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        Custom_Titles.Label5.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        Custom_Titles.Button1.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        Custom_Titles.Button2.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        Custom_Titles.Button3.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.ToolStripStatusLabel7.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.ToolStripStatusLabel8.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.ToolStripStatusLabel9.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.ToolStripStatusLabel10.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.ToolStripStatusLabel12.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.ToolStripStatusLabel13.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.ToolStripStatusLabel14.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.ToolStripStatusLabel15.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.ToolStripStatusLabel16.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.ToolStripStatusLabel17.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                    Case Is = "lvgridlines"
-                        frmMain.lv1.GridLineColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.lv2.GridLineColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.lv4.GridLineColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.lv5.GridLineColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.lv6.GridLineColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        select_drive.lv1.GridLineColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        Custom_Titles.ListView1.GridLineColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                    Case Is = "lvhighlight"
-                        frmMain.lv1.ItemHighlightColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        ' Only lv1 and lv6 get an unfocused highlight colour; the other lists keep
-                        ' their own.
-                        frmMain.lv1.ItemNotFocusedHighlighColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.lv2.ItemHighlightColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.lv4.ItemHighlightColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.lv5.ItemHighlightColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.lv6.ItemHighlightColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        frmMain.lv6.ItemNotFocusedHighlighColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        select_drive.lv1.ItemHighlightColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        ' The list highlight colour doubles as the back colour of the three
-                        ' Custom_Titles buttons.
-                        Custom_Titles.Button1.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        Custom_Titles.Button2.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        Custom_Titles.Button3.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        Custom_Titles.ListView1.ItemHighlightColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                    Case Is = "frmbackground"
-                        frmMain.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                        Custom_Titles.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                    Case Is = "frmimage"
-                        ' The literal "false" means no image. The value is already lowercased, so
-                        ' "False" matches as well.
-                        If Not tmparray(1) = "false" Then frmMain.BackgroundImage = ImageFromFile(Common_Functions.Handle_Backslash(thmDir, 1) & tmparray(1))
-                    Case Is = "ssbackground"
-                        frmMain.ss1.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                    Case Is = "ssforeground"
-                        frmMain.ss1.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
-                    Case Is = "sslocation"
-                        If Not tmparray(1) = "false" Then frmMain.ToolStripStatusLabel3.Image = ImageFromFile(Common_Functions.Handle_Backslash(thmDir, 1) & tmparray(1))
-                    Case Is = "sstotalgames"
-                        If Not tmparray(1) = "false" Then frmMain.ToolStripStatusLabel4.Image = ImageFromFile(Common_Functions.Handle_Backslash(thmDir, 1) & tmparray(1))
-                End Select
+                ' A line that fails (an image missing or not an image, say) is skipped, and the
+                ' rest still apply.
+                Try
+                    Select Case tmparray(0)
+                        Case Is = "btnchkborder"
+                            ' Each main-menu colour is written twice, once to the live menu and once
+                            ' to CustomThemeCreator's copy. Both must stay in step when keys are
+                            ' added.
+                            frmMain.mainMenu.ButtonAppearance.SelectedAppearance.Border = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            CustomThemeCreator.MainMenuAppearance.ButtonAppearance.SelectedAppearance.Border = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                        Case Is = "btnchkbackground"
+                            frmMain.mainMenu.ButtonAppearance.CheckedAppearance.Background = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            CustomThemeCreator.MainMenuAppearance.ButtonAppearance.CheckedAppearance.Background = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                        Case Is = "btnchkprsbackground"
+                            frmMain.mainMenu.ButtonAppearance.CheckedAppearance.PressedBackground = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            CustomThemeCreator.MainMenuAppearance.ButtonAppearance.CheckedAppearance.PressedBackground = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                        Case Is = "btnchkselbackground"
+                            frmMain.mainMenu.ButtonAppearance.CheckedAppearance.SelectedBackground = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            CustomThemeCreator.MainMenuAppearance.ButtonAppearance.CheckedAppearance.SelectedBackground = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                        Case Is = "chkgradbegin"
+                            frmMain.mainMenu.ImageMarginAppearance.Normal.GradientBegin = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            CustomThemeCreator.MainMenuAppearance.ImageMarginAppearance.Normal.GradientBegin = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                        Case Is = "chkgradend"
+                            frmMain.mainMenu.ImageMarginAppearance.Normal.GradientEnd = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            CustomThemeCreator.MainMenuAppearance.ImageMarginAppearance.Normal.GradientEnd = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                        Case Is = "chkgradmid"
+                            frmMain.mainMenu.ImageMarginAppearance.Normal.GradientMiddle = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            CustomThemeCreator.MainMenuAppearance.ImageMarginAppearance.Normal.GradientMiddle = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                        Case Is = "mnubackground"
+                            frmMain.MenuStrip1.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            CustomThemeCreator.MainMenu.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                        Case Is = "mnuforeground"
+                            frmMain.MenuStrip1.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            CustomThemeCreator.MainMenu.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                        Case Is = "mnuitemborder"
+                            frmMain.mainMenu.MenuItemAppearance.Border = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            CustomThemeCreator.MainMenuAppearance.MenuItemAppearance.Border = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                        Case Is = "mnuitemselborder"
+                            frmMain.mainMenu.MenuStripAppearance.Border = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            CustomThemeCreator.MainMenuAppearance.MenuStripAppearance.Border = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                        Case Is = "mnuitemprsgradbegin"
+                            frmMain.mainMenu.MenuItemAppearance.PressedGradientBegin = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            CustomThemeCreator.MainMenuAppearance.MenuItemAppearance.PressedGradientBegin = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                        Case Is = "mnuitemprsgradend"
+                            frmMain.mainMenu.MenuItemAppearance.PressedGradientEnd = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            CustomThemeCreator.MainMenuAppearance.MenuItemAppearance.PressedGradientEnd = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                        Case Is = "mnuitemprsgradmiddle"
+                            frmMain.mainMenu.MenuItemAppearance.PressedGradientMiddle = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            CustomThemeCreator.MainMenuAppearance.MenuItemAppearance.PressedGradientMiddle = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                        Case Is = "mnuitemselgradbegin"
+                            frmMain.mainMenu.MenuItemAppearance.SelectedGradientBegin = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            CustomThemeCreator.MainMenuAppearance.MenuItemAppearance.SelectedGradientBegin = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                        Case Is = "mnuitemselgradend"
+                            frmMain.mainMenu.MenuItemAppearance.SelectedGradientEnd = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            CustomThemeCreator.MainMenuAppearance.MenuItemAppearance.SelectedGradientEnd = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                        Case Is = "drdownbackground"
+                            frmMain.mainMenu.ToolStripAppearance.DropDownBackground = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            CustomThemeCreator.MainMenuAppearance.ToolStripAppearance.DropDownBackground = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                        Case Is = "drdownseperator"
+                            frmMain.mainMenu.SeparatorAppearance.Dark = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            CustomThemeCreator.MainMenuAppearance.SeparatorAppearance.Dark = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                        Case Is = "drdownhighlight"
+                            frmMain.mainMenu.MenuItemAppearance.Selected = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            CustomThemeCreator.MainMenuAppearance.MenuItemAppearance.Selected = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                        Case Is = "tabselbackground"
+                            frmMain.MyTabControl1.HeaderSelectedBackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            ' The selected-tab colour also drives the About box OK button and the
+                            ' Progress form background.
+                            AboutBox1.OKButton.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            Progress.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                        Case Is = "tabunselbackground"
+                            frmMain.MyTabControl1.HeaderBackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                        Case Is = "tabselforeground"
+                            frmMain.MyTabControl1.HeaderSelectedForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                        Case Is = "tabunselforeground"
+                            frmMain.MyTabControl1.HeaderForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                        Case Is = "lvbackground"
+                            frmMain.lv1.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.lv2.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.lv4.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.lv5.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.lv6.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            ' The list background colour is shared by the panel, the rich text box,
+                            ' both status strips, the drive picker and the Custom_Titles form.
+                            frmMain.Panel1.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            select_drive.lv1.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            AboutBox1.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            AboutBox1.TextBoxDescription.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            Custom_Titles.ListView1.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            Custom_Titles.TextBox1.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            Custom_Titles.TextBox2.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.rtb1.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.StatusStrip1.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.StatusStrip2.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                        Case Is = "lvforeground"
+                            frmMain.lv1.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.lv2.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.lv4.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.lv5.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.lv6.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.rtb1.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.Label2.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.Label5.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.Label6.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.Label1.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.Label7.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            select_drive.lv1.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            AboutBox1.LabelCopyright.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            AboutBox1.LabelProductName.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            AboutBox1.LabelVersion.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            AboutBox1.TextBoxDescription.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            AboutBox1.OKButton.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            Progress.Label1.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            Custom_Titles.ListView1.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            Custom_Titles.TextBox1.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            Custom_Titles.TextBox2.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            Custom_Titles.Label1.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            Custom_Titles.Label2.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            Custom_Titles.Label3.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            Custom_Titles.Label4.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            Custom_Titles.Label5.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            Custom_Titles.Button1.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            Custom_Titles.Button2.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            Custom_Titles.Button3.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.ToolStripStatusLabel7.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.ToolStripStatusLabel8.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.ToolStripStatusLabel9.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.ToolStripStatusLabel10.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.ToolStripStatusLabel12.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.ToolStripStatusLabel13.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.ToolStripStatusLabel14.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.ToolStripStatusLabel15.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.ToolStripStatusLabel16.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.ToolStripStatusLabel17.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                        Case Is = "lvgridlines"
+                            frmMain.lv1.GridLineColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.lv2.GridLineColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.lv4.GridLineColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.lv5.GridLineColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.lv6.GridLineColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            select_drive.lv1.GridLineColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            Custom_Titles.ListView1.GridLineColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                        Case Is = "lvhighlight"
+                            frmMain.lv1.ItemHighlightColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            ' Only lv1 and lv6 get an unfocused highlight colour; the other lists keep
+                            ' their own.
+                            frmMain.lv1.ItemNotFocusedHighlighColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.lv2.ItemHighlightColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.lv4.ItemHighlightColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.lv5.ItemHighlightColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.lv6.ItemHighlightColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            frmMain.lv6.ItemNotFocusedHighlighColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            select_drive.lv1.ItemHighlightColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            ' The list highlight colour doubles as the back colour of the three
+                            ' Custom_Titles buttons.
+                            Custom_Titles.Button1.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            Custom_Titles.Button2.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            Custom_Titles.Button3.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            Custom_Titles.ListView1.ItemHighlightColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                        Case Is = "frmbackground"
+                            frmMain.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                            Custom_Titles.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                        Case Is = "frmimage"
+                            ' The literal "false" means no image. The value is already lowercased, so
+                            ' "False" matches as well.
+                            If Not tmparray(1) = "false" Then frmMain.BackgroundImage = ImageFromFile(Common_Functions.Handle_Backslash(thmDir, 1) & tmparray(1))
+                        Case Is = "ssbackground"
+                            frmMain.ss1.BackColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                        Case Is = "ssforeground"
+                            frmMain.ss1.ForeColor = CType(CustomThemeCreator.Check_Trans2(tmparray(1)), Color)
+                        Case Is = "sslocation"
+                            If Not tmparray(1) = "false" Then frmMain.ToolStripStatusLabel3.Image = ImageFromFile(Common_Functions.Handle_Backslash(thmDir, 1) & tmparray(1))
+                        Case Is = "sstotalgames"
+                            If Not tmparray(1) = "false" Then frmMain.ToolStripStatusLabel4.Image = ImageFromFile(Common_Functions.Handle_Backslash(thmDir, 1) & tmparray(1))
+                    End Select
+                Catch
+                End Try
             End If
         Loop
         sr.Close()
@@ -266,10 +271,12 @@ Module Theme_Options
                 If (Extract_Default_Theme() = False) Then
                     MsgBox("The default theme directory does not exist and there was an error creating its replacement, please make sure the themes directory exists and has write permissions", MsgBoxStyle.Critical, "Error")
                     Application.Exit()
+                    Exit Sub
                 End If
             Catch ex As Exception
                 MsgBox("The default theme directory does not exist and there was an error creating its replacement, please make sure the themes directory exists and has write permissions", MsgBoxStyle.Critical, "Error")
                 Application.Exit()
+                Exit Sub
             End Try
         End If
         Dim thdir As String = Handle_Backslash(Application.StartupPath, 1) & "\themes\" & Theme_Name

@@ -519,6 +519,12 @@ SkipAllFull:
         Dim tmpDirInfo As IO.DirectoryInfo
         Dim tmpDir As String = Handle_Backslash(baseDir, 1) & gmid & ".tmp\"
 
+        ' The old files stay when the tool made no new game.
+        If Not IO.File.Exists(tmpDir & gmid & ".wbfs") Then
+            My.Computer.FileSystem.DeleteDirectory(tmpDir, FileIO.DeleteDirectoryOption.DeleteAllContents)
+            Exit Sub
+        End If
+
         For Each oldFile As String In IO.Directory.GetFiles(baseDir, gmid & "*.wbf*")
             IO.File.Delete(oldFile)
         Next
@@ -740,11 +746,12 @@ SkipAllFull:
                     moveArgs = frmMain.lv2.Items(0).SubItems(4).Text
                     movePos = InStr(moveArgs, ";")
                     moveSrc = Left(moveArgs, movePos - 1)
-                    If IO.File.Exists(moveSrc) Then
+                    ' The source goes, and leaves its list, only when the copy succeeded.
+                    If moveResult <> 0 AndAlso IO.File.Exists(moveSrc) Then
                         IO.File.Delete(moveSrc)
                     End If
                     frmMain.curPercent = Nothing
-                    If frmMain.lv2.Items(0).SubItems(5).Text <> Nothing Then
+                    If moveResult <> 0 AndAlso frmMain.lv2.Items(0).SubItems(5).Text <> Nothing Then
                         Remove_From_List(frmMain.lv2.Items(0).SubItems(5).Text)
                     End If
                     frmMain.lv2.Items(0).Remove()
@@ -763,11 +770,12 @@ SkipAllFull:
                     moveOverArgs = frmMain.lv2.Items(0).SubItems(4).Text
                     moveOverPos = InStr(moveOverArgs, ";")
                     moveOverSrc = Left(moveOverArgs, moveOverPos - 1)
-                    If IO.File.Exists(moveOverSrc) Then
+                    ' The source goes, and leaves its list, only when the copy succeeded.
+                    If moveOverResult <> 0 AndAlso IO.File.Exists(moveOverSrc) Then
                         IO.File.Delete(moveOverSrc)
                     End If
                     frmMain.curPercent = Nothing
-                    If frmMain.lv2.Items(0).SubItems(5).Text <> Nothing Then
+                    If moveOverResult <> 0 AndAlso frmMain.lv2.Items(0).SubItems(5).Text <> Nothing Then
                         Remove_From_List(frmMain.lv2.Items(0).SubItems(5).Text)
                     End If
                     frmMain.lv2.Items(0).Remove()
@@ -1013,7 +1021,7 @@ SkipAllFull:
                     totalSize = GetFileSize(isoPath) / 1.07376701981982E+9
                 End If
 
-                frmMain.lv1.Items.Add(New ListViewItem(New String() {tmpVar(0), tmpVar(1), Format(totalSize, "0.00"), tmpVar(3), tmpVar(4), tmpVar(5), tmpVar(6), ""}))
+                frmMain.lv1.Items.Add(New ListViewItem(New String() {tmpVar(0), tmpVar(1), Format(totalSize, "0.00"), tmpVar(3), tmpVar(4), tmpVar(5), tmpVar(6), "", "", ""}))
             Case 2
                 removeIndex = tmpVar(0)
                 frmMain.lv1.Items(removeIndex).Remove()
@@ -1077,7 +1085,7 @@ SkipAllFull:
 
             For Each themeEntry As IO.FileSystemInfo In themeDir.GetFileSystemInfos()
                 If themeEntry.Name <> "Default" Then
-                    If themeEntry.Attributes = IO.FileAttributes.Directory Then
+                    If (themeEntry.Attributes And IO.FileAttributes.Directory) = IO.FileAttributes.Directory Then
                         themeMenuItem = New ToolStripMenuItem(themeEntry.Name)
                         frmMain.ThemeToolStripMenuItem.DropDownItems.Add(themeMenuItem)
                         themeMenuItem.Tag = themeEntry.Name
@@ -1153,6 +1161,8 @@ SkipAllFull:
         Dim unzipProc As New Process()
         unzipProc.StartInfo.FileName = Handle_Backslash(Application.StartupPath, 1) & "unzip.exe"
         unzipProc.StartInfo.Arguments = "wiitdb"
+        ' "wiitdb" names wiitdb.zip in the program's folder, which is where it unpacks.
+        unzipProc.StartInfo.WorkingDirectory = Application.StartupPath
         unzipProc.StartInfo.UseShellExecute = False
         unzipProc.StartInfo.CreateNoWindow = True
         unzipProc.StartInfo.RedirectStandardOutput = True
@@ -1204,7 +1214,9 @@ SkipAllFull:
         Dim sizeText As String
         Dim textSize As SizeF
 
-        textSize = g.MeasureString(txt, New Font("Microsoft Sans Serif", 8.25F))
+        Using measureFont As New Font("Microsoft Sans Serif", 8.25F)
+            textSize = g.MeasureString(txt, measureFont)
+        End Using
         sizeText = "Height : " & textSize.Height.ToString() & ", Width: " & textSize.Width.ToString()
 
         Return textSize.Width.ToString()

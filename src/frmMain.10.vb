@@ -33,18 +33,18 @@ Partial Public Class frmMain
     Public Sub SortMyListView(ByVal ListViewToSort As ListView, ByVal ColumnNumber As _
         Integer, ByVal SortAsc As Boolean, Optional ByVal Resort As Boolean = False, _
         Optional ByVal ForceSort As Boolean = False)
-        ' These Static values live as long as the form and are shared by every list passed in.
-        ' Clicking column 2 of lv5 right after column 2 of lv4 therefore toggles to descending
-        ' instead of starting ascending.
+        ' These Static values live as long as the form and remember the list they belong to, so
+        ' clicking column 2 of lv5 right after column 2 of lv4 starts ascending.
         Static LastColumnClicked As Integer = -1
         Static LastSortOrder As SortOrder = SortOrder.Ascending
+        Static LastListSorted As ListView = Nothing
         Dim NewSortOrder As SortOrder
 
         If Resort Then
 
             NewSortOrder = LastSortOrder
 
-        ElseIf LastColumnClicked = ColumnNumber Then
+        ElseIf LastColumnClicked = ColumnNumber AndAlso LastListSorted Is ListViewToSort Then
 
             ' Sorting on the same column as last time. If the last sort order was ascending,
             ' set a descending sort order for this time. If the last sort order was 
@@ -109,6 +109,7 @@ Partial Public Class frmMain
         ' Save the current sort order.
         LastColumnClicked = ColumnNumber
         LastSortOrder = NewSortOrder
+        LastListSorted = ListViewToSort
 
         ' Set to nothing so it doesn't always sort.
         ListViewToSort.ListViewItemSorter = Nothing

@@ -551,7 +551,7 @@ Partial Public Class frmMain
         CheckIsoInfo.BeginOutputReadLine()
         CheckIsoInfo.WaitForExit()
         CheckIsoInfo.Dispose()
-        If InStr(tmptag2.ToLower, "bad magic") > 0 Then
+        If InStr(LCase(tmptag2), "bad magic") > 0 Then
             Return False
         End If
         Return True

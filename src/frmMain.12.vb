@@ -244,6 +244,7 @@ Partial Public Class frmMain
             If testlength > maxlength Then maxlength = testlength
         Next
         MyTabControl1.HeaderHeight = maxlength
+        g.Dispose()
         Me.Refresh()
 
     End Sub

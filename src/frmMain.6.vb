@@ -121,21 +121,21 @@ Partial Public Class frmMain
 
             strCmd += " convert """ & strNewFile & ".iso""" ' <other options> -0 -b "F:\Wii games\ACTP" convert "F:\Wii games\ACTP\ACTP_S_American_Cube_to_Wii_Transfer.iso"
 
-            If Not System.IO.File.Exists(Handle_Backslash(strNewDir, 1) & lvItem.SubItems(0).Text & "_" & lvItem.SubItems(1).Text.Replace(" ", "_") & ".iso") Then
+            If Not System.IO.File.Exists(strNewFile & ".iso") Then
                 lv2.Items.Add(New ListViewItem(New String() {lvItem.SubItems(0).Text, lvItem.SubItems(1).Text, "Queued", "Create .iso File", strCmd}))
             Else
                 If mmsgbox.dlgResult = "notoall" Or mmsgbox.dlgResult = "yestoall" Then
                 Else
-                    mmsgbox.mbox(language.langConst00 & " " & lvItem.SubItems(0).Text & "_" & lvItem.SubItems(1).Text.Replace(" ", "_") & ".iso " & language.langConst01, language.langConst02)
+                    mmsgbox.mbox(language.langConst00 & " " & strNewFile.Substring(Handle_Backslash(strNewDir, 1).Length) & ".iso " & language.langConst01, language.langConst02)
                     Application.DoEvents()
                 End If
 
                 If mmsgbox.dlgResult = "yestoall" Then
-                    lv2.Items.Add(New ListViewItem(New String() {lvItem.SubItems(0).Text, lvItem.SubItems(1).Text, "Queued", "Create .iso File - Overwrite", strCmd & ";" & Handle_Backslash(strNewDir, 1) & lvItem.SubItems(0).Text & "_" & lvItem.SubItems(1).Text.Replace(" ", "_") & ".iso"}))
+                    lv2.Items.Add(New ListViewItem(New String() {lvItem.SubItems(0).Text, lvItem.SubItems(1).Text, "Queued", "Create .iso File - Overwrite", strCmd & ";" & strNewFile & ".iso"}))
                 ElseIf mmsgbox.dlgResult = "notoall" Then
                     Continue For
                 ElseIf mmsgbox.dlgResult = "yes" Then
-                    lv2.Items.Add(New ListViewItem(New String() {lvItem.SubItems(0).Text, lvItem.SubItems(1).Text, "Queued", "Create .iso File - Overwrite", strCmd & ";" & Handle_Backslash(strNewDir, 1) & lvItem.SubItems(0).Text & "_" & lvItem.SubItems(1).Text.Replace(" ", "_") & ".iso"}))
+                    lv2.Items.Add(New ListViewItem(New String() {lvItem.SubItems(0).Text, lvItem.SubItems(1).Text, "Queued", "Create .iso File - Overwrite", strCmd & ";" & strNewFile & ".iso"}))
                     mmsgbox.dlgResult = Nothing
                 End If
             End If

@@ -91,21 +91,21 @@ Partial Public Class frmMain
             End If
             wiiopt += " extract_iso " + i.SubItems(0).Text + " " + ControlChars.Quote + srcSubstring + ".iso" + ControlChars.Quote
 
-            ' The overwrite row below queues this same untrimmed path after the ";".
-            If IO.File.Exists(Handle_Backslash(wiipath, 1) & i.SubItems(0).Text & "_" & i.SubItems(1).Text.Replace(" ", "_") & ".iso") = False Then
+            ' The overwrite row below queues this same trimmed path after the ";".
+            If IO.File.Exists(srcSubstring & ".iso") = False Then
                 lv2.Items.Add(New ListViewItem(New String() {i.SubItems(0).Text, i.SubItems(1).Text, "Queued", "Extract .iso File", wiiopt}))
             Else
                 If (mmsgbox.dlgResult = "notoall" Or mmsgbox.dlgResult = "yestoall") Then
                 Else
-                    mmsgbox.mbox(langConst00 + " " + i.SubItems(0).Text + ".iso " + langConst01, langConst02)
+                    mmsgbox.mbox(langConst00 + " " + srcSubstring.Substring(Handle_Backslash(wiipath, 1).Length) + ".iso " + langConst01, langConst02)
                     Application.DoEvents()
                 End If
                 If mmsgbox.dlgResult = "yestoall" Then
-                    lv2.Items.Add(New ListViewItem(New String() {i.SubItems(0).Text, i.SubItems(1).Text, "Queued", "Extract .iso File - Overwrite", wiiopt + ";" & Handle_Backslash(wiipath, 1) & i.SubItems(0).Text & "_" & i.SubItems(1).Text.Replace(" ", "_") & ".iso"}))
+                    lv2.Items.Add(New ListViewItem(New String() {i.SubItems(0).Text, i.SubItems(1).Text, "Queued", "Extract .iso File - Overwrite", wiiopt + ";" & srcSubstring & ".iso"}))
                 ElseIf mmsgbox.dlgResult = "notoall" Then
                     Continue For
                 ElseIf mmsgbox.dlgResult = "yes" Then
-                    lv2.Items.Add(New ListViewItem(New String() {i.SubItems(0).Text, i.SubItems(1).Text, "Queued", "Extract .iso File - Overwrite", wiiopt + ";" & Handle_Backslash(wiipath, 1) & i.SubItems(0).Text & "_" & i.SubItems(1).Text.Replace(" ", "_") & ".iso"}))
+                    lv2.Items.Add(New ListViewItem(New String() {i.SubItems(0).Text, i.SubItems(1).Text, "Queued", "Extract .iso File - Overwrite", wiiopt + ";" & srcSubstring & ".iso"}))
                     mmsgbox.dlgResult = Nothing
                 End If
             End If
@@ -205,20 +205,20 @@ Partial Public Class frmMain
             End If
             wiiopt += " extract_iso " + i.SubItems(0).Text + " " + ControlChars.Quote + srcSubstring + ".iso" + ControlChars.Quote
 
-            If IO.File.Exists(Handle_Backslash(folderpath, 1) & i.SubItems(0).Text & "_" & i.SubItems(1).Text.Replace(" ", "_") & ".iso") = False Then
+            If IO.File.Exists(srcSubstring & ".iso") = False Then
                 lv2.Items.Add(New ListViewItem(New String() {i.SubItems(0).Text, i.SubItems(1).Text, "Queued", "Extract .iso File", wiiopt, "0", ""}))
             Else
                 If (mmsgbox.dlgResult = "notoall" Or mmsgbox.dlgResult = "yestoall") Then
                 Else
-                    mmsgbox.mbox(langConst00 + " " + i.SubItems(0).Text + ".iso " + langConst01, langConst02)
+                    mmsgbox.mbox(langConst00 + " " + srcSubstring.Substring(Handle_Backslash(folderpath, 1).Length) + ".iso " + langConst01, langConst02)
                     Application.DoEvents()
                 End If
                 If mmsgbox.dlgResult = "yestoall" Then
-                    lv2.Items.Add(New ListViewItem(New String() {i.SubItems(0).Text, i.SubItems(1).Text, "Queued", "Extract .iso File - Overwrite", wiiopt + ";" & Handle_Backslash(folderpath, 1) & i.SubItems(0).Text & "_" & i.SubItems(1).Text.Replace(" ", "_") & ".iso"}))
+                    lv2.Items.Add(New ListViewItem(New String() {i.SubItems(0).Text, i.SubItems(1).Text, "Queued", "Extract .iso File - Overwrite", wiiopt + ";" & srcSubstring & ".iso"}))
                 ElseIf mmsgbox.dlgResult = "notoall" Then
                     Continue For
                 ElseIf mmsgbox.dlgResult = "yes" Then
-                    lv2.Items.Add(New ListViewItem(New String() {i.SubItems(0).Text, i.SubItems(1).Text, "Queued", "Extract .iso File - Overwrite", wiiopt + ";" & Handle_Backslash(folderpath, 1) & i.SubItems(0).Text & "_" & i.SubItems(1).Text.Replace(" ", "_") & ".iso"}))
+                    lv2.Items.Add(New ListViewItem(New String() {i.SubItems(0).Text, i.SubItems(1).Text, "Queued", "Extract .iso File - Overwrite", wiiopt + ";" & srcSubstring & ".iso"}))
                     mmsgbox.dlgResult = Nothing
                 End If
             End If

@@ -473,12 +473,12 @@ Partial Public Class frmMain
             Return
         End If
         Dim H As String = Nothing
-        ' Only lines holding both "%" and "eta" are treated as progress. The first two characters
-        ' are read as the percent. For "45% done ETA: 00:12" the bar gets 45 and the label gets
+        ' Only lines holding both "%" and "eta" are treated as progress. What comes before the "%"
+        ' is read as the percent. For "45% done ETA: 00:12" the bar gets 45 and the label gets
         ' "ETA: 00:12". A line with "eta" but no "eta:" puts the whole line in the label.
         If InStr(Tex, "%") > 0 And InStr(LCase(Tex), "eta") > 0 Then
 
-            H = Microsoft.VisualBasic.Left(Tex, 2)
+            H = Microsoft.VisualBasic.Left(Tex, InStr(Tex, "%") - 1)
             tspb1.Value = Int(H)
             ToolStripStatusLabel10.Text = Microsoft.VisualBasic.Right(Tex, Microsoft.VisualBasic.Len(Tex) - InStr(Tex.ToLower, "eta:") + 1)
 
@@ -494,7 +494,7 @@ Partial Public Class frmMain
             Return
         End If
         If InStr(Tex, "%") > 0 And InStr(LCase(Tex), "eta") > 0 Then
-            H = Microsoft.VisualBasic.Left(Tex, 2)
+            H = Microsoft.VisualBasic.Left(Tex, InStr(Tex, "%") - 1)
             tspb1.Value = Int(H)
             ' curPercent is only updated by the second runner, so it reflects waited-on jobs
             ' alone.

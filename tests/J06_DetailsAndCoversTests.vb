@@ -79,9 +79,12 @@ Public Class J06_DetailsAndCoversTests
                        Main.ShowFlatCoverToolStripMenuItem.PerformClick()
                        hover()
                        Assert.Equal(Color.Red.ToArgb(), colour(Main.PictureBox1))
+                       Dim replaced As Image = Main.PictureBox1.Image
                        Main.Show3dCoverToolStripMenuItem.PerformClick()
                        hover()
                        Assert.Equal(Color.Lime.ToArgb(), colour(Main.PictureBox1))
+                       ' the cover it replaced is released at once
+                       Assert.ThrowsAny(Of ArgumentException)(Function() replaced.Width)
                        Main.ShowDiscCoverToolStripMenuItem.PerformClick()
                        hover()
                        Assert.Equal(EmbeddedImage("Wii_Game_Manager.noimagedisc.png").Size, Main.PictureBox1.Image.Size)

@@ -70,6 +70,18 @@ Public Class J08_WbfsFileJobsTests
                    Assert.Equal(3, Main.lv4.Items.Cast(Of ListViewItem).Skip(logged).Count(Function(i) i.SubItems(3).Text.StartsWith("Error - Source and destination")))
                    Assert.Contains(language.langConst13, Ui.Seen.Last())
                    Assert.Equal(6, Directory.GetFiles(src).Length)
+
+                   ' a move whose copy fails (its folder is gone when the queue gets to it), plain or
+                   ' overwriting, keeps the games and their rows
+                   Dim gone As String = TbData.NewDir()
+                   File.WriteAllText(Path.Combine(gone, "TBAE01.wbfs"), "old")
+                   TbData.Pick(Main.lv1, "TBAE01", "TBBE01")
+                   TbData.Click(Main.MoveToToolStripMenuItem1, gone, "Yes to all")
+                   Assert.Contains("Move File - Overwrite", Main.lv2.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(3).Text))
+                   Directory.Delete(gone, True)
+                   Assert.True(TbData.RunQueue())
+                   Assert.Equal(6, Directory.GetFiles(src).Length)
+                   Assert.Equal(3, Main.lv1.Items.Count)
                    Main.Timer1.Start()
                    TbData.CleanUp()
                End Sub)
@@ -89,6 +101,14 @@ Public Class J08_WbfsFileJobsTests
                    ' the tool rebuilt the game in TBAE01.tmp (and wrote its .txt); the parts were replaced
                    Assert.Equal("TBAE01.wbfs|TBAE01_Split Game.txt", TbData.Files(src))
                    Assert.Equal(&H260000, New FileInfo(Path.Combine(src, "TBAE01.wbfs")).Length)
+
+                   ' the tool makes no game of a damaged file: the old files stay
+                   File.WriteAllText(Path.Combine(src, "TBAE01.wbfs"), "damaged")
+                   TbData.Pick(Main.lv1)
+                   TbData.Click(Main.NoSplitToolStripMenuItem4, Nothing)
+                   Assert.True(TbData.RunQueue())
+                   Assert.Equal("TBAE01.wbfs|TBAE01_Split Game.txt", TbData.Files(src))
+                   Assert.Equal("damaged", File.ReadAllText(Path.Combine(src, "TBAE01.wbfs")))
                    TbData.CleanUp()
                End Sub)
     End Sub

@@ -31,6 +31,14 @@ Public Class J17_CoversTests
         Assert.EndsWith("Download Flat Cover=Success", Logged("RXXE01"))
         Assert.EndsWith("Download Flat Cover=Not Found", Logged("RNNE01"))
         Assert.EndsWith("Download Flat Cover=Already Exists", Logged("RZZE01"))
+
+        ' a download that cannot be saved (its folder is gone) is not logged as a success
+        Serve("cover3D", "US", "RXXE01")
+        Directory.Delete(dir & "/3d")
+        Main.lv1.Items(0).Selected = True
+        Main.DownloadSelectedMissing3dCoversToolStripMenuItem.PerformClick()
+        Assert.True(WaitFor(Function() Main.lv2.Items.Count = 0, 60), "queue done")
+        Assert.StartsWith("Download 3d Cover=Error - ", Logged("RXXE01").Split(";"c).Last())
     End Sub
 
     Private Shared Sub SelectedAllKinds(ByVal dir As String)

@@ -47,7 +47,14 @@ Public Class J21_TitlesTests
                          ct.DeleteThisValueToolStripMenuItem.PerformClick()
                          ct.Button3.PerformClick()
                      End Sub)
-        Main.EdToolStripMenuItem.PerformClick()
+        ' started from another folder (as by a shortcut), the dialog still lists the program's file
+        Dim cwd As String = Environment.CurrentDirectory
+        Environment.CurrentDirectory = TcUi.Temp()
+        Try
+            Main.EdToolStripMenuItem.PerformClick()
+        Finally
+            Environment.CurrentDirectory = cwd
+        End Try
         Assert.Equal("RAAE01=Old Title", listed)
         Assert.Equal({"RAAE01 = Changed", "RBBE01 = New Game"}, File.ReadAllLines(Path.Combine(AppDir, "custom_titles.txt")).Select(Function(l) l.Trim()))
         Assert.Equal("RAAE01=Changed;RBBE01=New Game", Titles())

@@ -83,7 +83,7 @@ Public Class J23_OptionsThemesLanguageTests
     End Sub
 
     Private Shared Sub Themes()
-        Dim dir As String = Theme("TcBlue", "lvbackground=ff102030", "mnubackground=Red", "frmimage=TcBlue_bg.png")
+        Dim dir As String = Theme("TcBlue", "sslocation=missing.png", "lvbackground=ff102030", "mnubackground=Red", "frmimage=TcBlue_bg.png")
         Try
             TcUi.Restart()
             Dim item As ToolStripMenuItem = Main.ThemeToolStripMenuItem.DropDownItems.OfType(Of ToolStripMenuItem).Single(Function(i) i.Text = "TcBlue")
@@ -99,7 +99,7 @@ Public Class J23_OptionsThemesLanguageTests
     End Sub
 
     Private Shared Sub Creator()
-        Dim imp As String = Theme("TcImp", "lvbackground=ff405060", "frmimage=tcimp_bg.png"), saved As String = Path.Combine(AppDir, "themes", "TcSaved")
+        Dim imp As String = Theme("TcImp", "sslocation=missing.png", "lvbackground=ff405060", "frmimage=tcimp_bg.png"), saved As String = Path.Combine(AppDir, "themes", "TcSaved")
         Dim imported As Integer, icon As Boolean, ct As CustomThemeCreator = Nothing
         Try
             TcUi.Shown()

@@ -33,6 +33,12 @@ int CopyFileEx(const char *existing, const char *new_name, progress_routine prog
     fseek(src, 0, SEEK_END);
     total = ftell(src);
     fseek(src, 0, SEEK_SET);
+    /* the first call comes as the stream starts (CALLBACK_STREAM_SWITCH), before any byte */
+    if (progress && progress(total, 0, total, 0, 1, 1, 0, 0, data) != 0) {
+        fclose(src);
+        fclose(dst);
+        return 0;
+    }
     while ((n = fread(buf, 1, sizeof buf, src)) > 0) {
         if (fwrite(buf, 1, n, dst) != n)
             break;
