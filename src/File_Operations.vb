@@ -450,8 +450,10 @@ Module File_Operations
                 srcRequest.Abort()
                 Return False
             End If
+        Catch ex As WebException
+            If ex.Response IsNot Nothing Then ex.Response.Close()
+            Return False
         Catch ex As Exception
-            If TypeOf ex Is WebException AndAlso CType(ex, WebException).Response IsNot Nothing Then CType(ex, WebException).Response.Close()
             Return False
         End Try
 
