@@ -18,21 +18,11 @@ Module AddFilesToListview
         Dim GM_Region As String = Nothing
         Dim GamePath As String
         Dim PathDialog As String
-        Dim GameFullPath As String = Nothing
         Dim FoldName As String = Nothing
         Dim FileName As String = Nothing
-        Dim FileExt As String = Nothing
         Dim fileCheck As String = Nothing
-        Dim drivType As Short
         Dim subItem As ListViewItem
-        Dim listDesign As String
-        Dim formerGameName As String
-        Dim formerGMSize As String
-        Dim x As Integer
         Dim Arg_Info As String
-        Dim w As Short
-        Dim wbfsFolder As String = Nothing
-        Dim outputStr As String = Nothing
         Dim startPos As Integer
         Dim endPos As Integer
 
@@ -153,9 +143,9 @@ Module AddFilesToListview
             If gmType = ".wbfs" Then
                 ' Adds up every top-level file in the folder named with this ID and an
                 ' extension starting ".wbf", so split parts count as one game.
-                For Each strSize As String In My.Computer.FileSystem.GetFiles(fInfo.DirectoryName, FileIO.SearchOption.SearchTopLevelOnly, gameID & "*.wbf*")
+                For Each partFile As String In My.Computer.FileSystem.GetFiles(fInfo.DirectoryName, FileIO.SearchOption.SearchTopLevelOnly, gameID & "*.wbf*")
 
-                    Dim partSizeInfo As System.IO.FileInfo = New System.IO.FileInfo(strSize)
+                    Dim partSizeInfo As System.IO.FileInfo = New System.IO.FileInfo(partFile)
                     Dim partFileSize As Long = partSizeInfo.Length
                     gameSize = gameSize + partFileSize
 
@@ -298,18 +288,18 @@ Module AddFilesToListview
 
             frmMain.List_A_Location = Handle_Backslash(GamePath, 1)
             ' Sizes are in binary GB, e.g. 500107862016 bytes gives "465.76GB".
-            frmMain.List_A_Size = Format((GM_Drive.TotalSize / 1024 / 1024 / 1024), "0.00").ToString & "GB"
-            frmMain.List_A_Free = Format((GM_Drive.AvailableFreeSpace / 1024 / 1024 / 1024), "0.00").ToString & "GB"
+            frmMain.List_A_Size = Format((GM_Drive.TotalSize / 1024 / 1024 / 1024), "0.00") & "GB"
+            frmMain.List_A_Free = Format((GM_Drive.AvailableFreeSpace / 1024 / 1024 / 1024), "0.00") & "GB"
             ' AvailableFreeSpace honours disk quotas, so "used" can include space this user
             ' cannot write to.
-            frmMain.List_A_Used = Format(((GM_Drive.TotalSize - GM_Drive.AvailableFreeSpace) / 1024 / 1024 / 1024), "0.00").ToString & "GB"
+            frmMain.List_A_Used = Format(((GM_Drive.TotalSize - GM_Drive.AvailableFreeSpace) / 1024 / 1024 / 1024), "0.00") & "GB"
 
         ElseIf tabNum = 1 Then
 
             frmMain.List_B_Location = Handle_Backslash(GamePath, 1)
-            frmMain.List_B_Size = Format((GM_Drive.TotalSize / 1024 / 1024 / 1024), "0.00").ToString & "GB"
-            frmMain.List_B_Free = Format((GM_Drive.AvailableFreeSpace / 1024 / 1024 / 1024), "0.00").ToString & "GB"
-            frmMain.List_B_Used = Format(((GM_Drive.TotalSize - GM_Drive.AvailableFreeSpace) / 1024 / 1024 / 1024), "0.00").ToString & "GB"
+            frmMain.List_B_Size = Format((GM_Drive.TotalSize / 1024 / 1024 / 1024), "0.00") & "GB"
+            frmMain.List_B_Free = Format((GM_Drive.AvailableFreeSpace / 1024 / 1024 / 1024), "0.00") & "GB"
+            frmMain.List_B_Used = Format(((GM_Drive.TotalSize - GM_Drive.AvailableFreeSpace) / 1024 / 1024 / 1024), "0.00") & "GB"
 
         End If
 
@@ -325,19 +315,14 @@ Module AddFilesToListview
     ''' </summary>
     Public Sub Add_WBFS_Partition_To_Listview(ByVal lvNum As Object, ByVal tabNum As Integer, Optional ByVal ListUpdate As Boolean = False)
 
-        Dim sFullPath As String = Nothing
-        Dim sDriveInfo As String
+        Dim lsArgs As String
         Dim sDriveCol As System.Collections.Generic.List(Of String)
         Dim sDriveLetter As String = Nothing
 
-        Dim sDriveType As Short
         Dim x As Integer
         Dim gameID As String
         Dim gameName As String
         Dim gameSize As String
-        Dim gameSizeGB As String
-        Dim gameUsed As String
-        Dim gameFree As String
         Dim Notes As String
         Dim GM_Region As String
         Dim subItem As ListViewItem
@@ -382,11 +367,11 @@ Module AddFilesToListview
 
         sDriveLetter = Handle_Backslash(frmMain.wbfsDrive)
 
-        sDriveInfo = sDriveLetter & " ls"
+        lsArgs = sDriveLetter & " ls"
 
         Dim winWbfsList As New Process
         winWbfsList.StartInfo.FileName = "wbfs_file.exe"
-        winWbfsList.StartInfo.Arguments = sDriveInfo
+        winWbfsList.StartInfo.Arguments = lsArgs
         winWbfsList.StartInfo.UseShellExecute = False
         winWbfsList.StartInfo.CreateNoWindow = True
         winWbfsList.StartInfo.RedirectStandardOutput = True
@@ -497,14 +482,11 @@ Module AddFilesToListview
         Next
 
         sDriveCol.Clear()
-        sDriveCol.Clear()
 
         Progress.Close()
         Progress.ProgressBar1.Value = 0
 
         lvNum.EndUpdate()
-
-        Dim lvCount As Integer = lvNum.Items.Count
 
         '++ Update drive info ++
 

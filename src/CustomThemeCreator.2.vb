@@ -32,7 +32,6 @@ Partial Public Class CustomThemeCreator
                 ' The whole line is lowercased, image file names included. Only the text between
                 ' the first and second '=' is used as the value.
                 Dim split As Array = line.ToLower.Split("=")
-                Dim asplit As String = Nothing
                 ' Unknown keys are ignored. If a key repeats, the later line wins because each
                 ' case simply overwrites the property.
                 ' A line that fails (an image missing or not an image, say) is skipped, and the

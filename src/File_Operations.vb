@@ -20,11 +20,8 @@ Module File_Operations
 
     'Reads game ID and Title
     Public Function Get_Game_Info(ByVal fName As String, ByRef gmID As String, ByRef gmTitle As String, ByVal gmType As String)
-        Dim sString As String = ""
-        Dim sString2 As String = ""
         Dim bytRead(0 To 5) As Byte
         Dim bytRead2(0 To 63) As Byte
-        Dim strLength As Integer
         Dim iStart As Integer = 0
         ' Opening happens outside the Try, so a missing or locked file throws to the caller, and
         ' only read errors return False. ReadByte returns -1 past the end, and converting that to
@@ -136,8 +133,7 @@ Module File_Operations
                 strLine = oFstream.ReadLine & vbNewLine
                 If InStr(strLine, " = ") > 0 Then
                     strLine = strLine.Replace("?"c, " "c)
-                    Dim tmp_strID As String = Common_Functions.Remove_Garbage_Chars(Left(strLine, 6))
-                    strID = tmp_strID
+                    strID = Common_Functions.Remove_Garbage_Chars(Left(strLine, 6))
                     ' Dropping the first 9 characters removes the 6-character ID and " = ", as in
                     ' "RSPE01 = Wii Sports" giving "Wii Sports" plus the appended newline.
                     strTitle = Common_Functions.Remove_Garbage_Chars(Right(strLine, Len(strLine) - 9))
@@ -154,15 +150,15 @@ Module File_Operations
         If File.Exists(Common_Functions.Handle_Backslash(Application.StartupPath, 1) & "titles.txt") Then
             dPath = Common_Functions.Handle_Backslash(Application.StartupPath, 1) & "titles.txt"
             Dim oFstream2 As New StreamReader(dPath)
-            Dim fldType As String = ""
+            Dim strLine2 As String = ""
             Dim strID2 As String = ""
             Dim strTitle2 As String = ""
             While oFstream2.Peek <> -1
-                fldType = oFstream2.ReadLine & vbNewLine
-                If InStr(fldType, " = ") > 0 Then
-                    fldType = fldType.Replace("?"c, " "c)
-                    strID2 = Common_Functions.Remove_Garbage_Chars(Left(fldType, 6))
-                    strTitle2 = Common_Functions.Remove_Garbage_Chars(Right(fldType, Len(fldType) - 9))
+                strLine2 = oFstream2.ReadLine & vbNewLine
+                If InStr(strLine2, " = ") > 0 Then
+                    strLine2 = strLine2.Replace("?"c, " "c)
+                    strID2 = Common_Functions.Remove_Garbage_Chars(Left(strLine2, 6))
+                    strTitle2 = Common_Functions.Remove_Garbage_Chars(Right(strLine2, Len(strLine2) - 9))
                     strTitle2 = strTitle2.Replace("  ", " ")
                     If LCase(strID2) <> "titles" Then
                         frmMain.lv3.Items.Add(New ListViewItem(New String() {strID2, strTitle2}))
@@ -175,8 +171,6 @@ Module File_Operations
 
     'Checks for game magic
     Public Function Check_Magic(ByVal fName As String, ByVal rettext As String, ByVal gmType As String)
-        Dim sString As String = ""
-        Dim sString2 As String = ""
         Dim iStart As Integer
         Dim bytRead(0 To 3) As Byte
 
@@ -263,11 +257,10 @@ Module File_Operations
             ' Byte counts are rounded to kilobytes, as in 153600 bytes showing as 150kb.
             frmMain.ToolStripStatusLabel10.Text = "Recieved - " & CType(CInt(Math.Round(e.BytesReceived * (1 / 1024))), String) & "kb of " & _
             CType(CInt(Math.Round(e.TotalBytesToReceive * (1 / 1024))), String) & "kb"
-            frmMain.tspb1.Value = Convert.ToInt32(e.ProgressPercentage)
         Else
             frmMain.ToolStripStatusLabel10.Text = "Recieved - " & CType(CInt(Math.Round(e.BytesReceived * (1 / 1024))), String) & "kb of Unknown"
         End If
-        frmMain.tspb1.Value = Convert.ToInt32(e.ProgressPercentage)
+        frmMain.tspb1.Value = e.ProgressPercentage
     End Sub
     Public Sub fileDownloader_DownloadFileCompleted( _
     ByVal sender As Object, _
@@ -289,9 +282,9 @@ Module File_Operations
     End Function
 
     Public Sub Download_Covers(ByVal gmID As String, ByVal CoverType As Integer, ByVal gmName As String)
-        Dim mypath As String = ""
+        Dim coverRegion As String = ""
         ' The fourth character of the game ID is the region letter, as in "RSPE01" giving "E".
-        mypath = Common_Functions.Cover_Download_Region(Mid(gmID, 4, 1))
+        coverRegion = Common_Functions.Cover_Download_Region(Mid(gmID, 4, 1))
         If CoverType = 0 Then
             ' Every cover type works on lv2.Items(0) and removes it when done, so the caller must
             ' keep the current job as the first row and the list must not be empty. A CoverType
@@ -303,10 +296,10 @@ Module File_Operations
             If File.Exists(Settings.myset_flat_location & gmID & ".png") = False Then
                 frmMain.lv2.Items(0).SubItems(2).Text = "Checking Remote"
                 Application.DoEvents()
-                If Check_Webfile_Exists("http://wiitdb.com/wiitdb/artwork/cover/" & mypath & "/" & gmID & ".png") <> False Then
+                If Check_Webfile_Exists("http://wiitdb.com/wiitdb/artwork/cover/" & coverRegion & "/" & gmID & ".png") <> False Then
                     frmMain.lv2.Items(0).SubItems(2).Text = "Downloading"
                     Application.DoEvents()
-                    InitiateDownload("http://wiitdb.com/wiitdb/artwork/cover/" & mypath & "/" & gmID & ".png", _
+                    InitiateDownload("http://wiitdb.com/wiitdb/artwork/cover/" & coverRegion & "/" & gmID & ".png", _
                     Settings.myset_flat_location & gmID & ".png")
 
                     ' The single shared WebClient throws if DownloadFileAsync is called while
@@ -332,10 +325,10 @@ Module File_Operations
             If File.Exists(Settings.myset_3d_location & gmID & ".png") = False Then
                 frmMain.lv2.Items(0).SubItems(2).Text = "Checking Remote"
                 Application.DoEvents()
-                If Check_Webfile_Exists("http://wiitdb.com/wiitdb/artwork/cover3D/" & mypath & "/" & gmID & ".png") <> False Then
+                If Check_Webfile_Exists("http://wiitdb.com/wiitdb/artwork/cover3D/" & coverRegion & "/" & gmID & ".png") <> False Then
                     frmMain.lv2.Items(0).SubItems(2).Text = "Downloading"
                     Application.DoEvents()
-                    InitiateDownload("http://wiitdb.com/wiitdb/artwork/cover3D/" & mypath & "/" & gmID & ".png", _
+                    InitiateDownload("http://wiitdb.com/wiitdb/artwork/cover3D/" & coverRegion & "/" & gmID & ".png", _
                     Settings.myset_3d_location & gmID & ".png")
                     While fileDownloader.IsBusy
                         Application.DoEvents()
@@ -366,10 +359,10 @@ Module File_Operations
             If File.Exists(Settings.myset_disc_location & gmID & ".png") = False Then
                 frmMain.lv2.Items(0).SubItems(2).Text = "Checking Remote"
                 Application.DoEvents()
-                If Check_Webfile_Exists("http://wiitdb.com/wiitdb/artwork/" & normloadloc & "/" & mypath & "/" & gmID & ".png") <> False Then
+                If Check_Webfile_Exists("http://wiitdb.com/wiitdb/artwork/" & normloadloc & "/" & coverRegion & "/" & gmID & ".png") <> False Then
                     frmMain.lv2.Items(0).SubItems(2).Text = "Downloading"
                     Application.DoEvents()
-                    InitiateDownload("http://wiitdb.com/wiitdb/artwork/" & normloadloc & "/" & mypath & "/" & gmID & ".png", _
+                    InitiateDownload("http://wiitdb.com/wiitdb/artwork/" & normloadloc & "/" & coverRegion & "/" & gmID & ".png", _
                     Settings.myset_disc_location & gmID & ".png")
                     While fileDownloader.IsBusy
                         Application.DoEvents()
@@ -379,10 +372,10 @@ Module File_Operations
                 Else
                     ' The second disc folder is tried only when the preferred one reports nothing,
                     ' and myset_disc_download decides which folder is preferred.
-                    If Check_Webfile_Exists("http://wiitdb.com/wiitdb/artwork/" & cusloadloc & "/" & mypath & "/" & gmID & ".png") <> False Then
+                    If Check_Webfile_Exists("http://wiitdb.com/wiitdb/artwork/" & cusloadloc & "/" & coverRegion & "/" & gmID & ".png") <> False Then
                         frmMain.lv2.Items(0).SubItems(2).Text = "Downloading"
                         Application.DoEvents()
-                        InitiateDownload("http://wiitdb.com/wiitdb/artwork/" & cusloadloc & "/" & mypath & "/" & gmID & ".png", _
+                        InitiateDownload("http://wiitdb.com/wiitdb/artwork/" & cusloadloc & "/" & coverRegion & "/" & gmID & ".png", _
                         Settings.myset_disc_location & gmID & ".png")
                         While fileDownloader.IsBusy
                             Application.DoEvents()
@@ -411,10 +404,10 @@ Module File_Operations
             If File.Exists(Settings.myset_full_location & gmID & ".png") = False Then
                 frmMain.lv2.Items(0).SubItems(2).Text = "Checking Remote"
                 Application.DoEvents()
-                If Check_Webfile_Exists("http://wiitdb.com/wiitdb/artwork/" & loadloc & "/" & mypath & "/" & gmID & ".png") <> False Then
+                If Check_Webfile_Exists("http://wiitdb.com/wiitdb/artwork/" & loadloc & "/" & coverRegion & "/" & gmID & ".png") <> False Then
                     frmMain.lv2.Items(0).SubItems(2).Text = "Downloading"
                     Application.DoEvents()
-                    InitiateDownload("http://wiitdb.com/wiitdb/artwork/" & loadloc & "/" & mypath & "/" & gmID & ".png", _
+                    InitiateDownload("http://wiitdb.com/wiitdb/artwork/" & loadloc & "/" & coverRegion & "/" & gmID & ".png", _
                     Settings.myset_full_location & gmID & ".png")
                     While fileDownloader.IsBusy
                         Application.DoEvents()
@@ -466,7 +459,6 @@ Module File_Operations
         Dim itemList As Object = Nothing
         Dim sfDlg As SaveFileDialog
         Dim x As Integer = Nothing
-        Dim lbffName As String = ""
         Dim strLine As String = ""
         Dim lv2 As Object = Nothing
 
@@ -502,8 +494,7 @@ Module File_Operations
         sfDlg.DefaultExt = "csv"
         sfDlg.AddExtension = True
         If sfDlg.ShowDialog(frmMain) = System.Windows.Forms.DialogResult.OK Then
-            lbffName = sfDlg.FileName
-            Dim oFSTream As New StreamWriter(lbffName)
+            Dim oFSTream As New StreamWriter(sfDlg.FileName)
             strLine = ""
 
             'Writing headers
@@ -512,7 +503,7 @@ Module File_Operations
             Next
             ' This drops the trailing comma. Each row uses lv2's column count, so every item needs
             ' at least that many subitems.
-            strLine = strLine.Substring(0, (CType(strLine.Length, Integer) - 1))
+            strLine = strLine.Substring(0, strLine.Length - 1)
             oFSTream.Write(strLine & vbNewLine)
 
             'Clearing vars
@@ -522,7 +513,7 @@ Module File_Operations
                 For idx As Integer = 0 To CType(lv2.columns.count - 1, Integer)
                     strLine += """" & lvit.SubItems(idx).Text & ""","
                 Next
-                strLine = strLine.Substring(0, (CType(strLine.Length, Integer) - 1))
+                strLine = strLine.Substring(0, strLine.Length - 1)
                 ' Line breaks are removed from cell text so each record stays on one line.
                 strLine = strLine.Replace(vbCr, String.Empty)
                 strLine = strLine.Replace(vbLf, String.Empty)
@@ -545,32 +536,32 @@ Module File_Operations
         ' Any error shows a message and Resume Next carries on at the following statement, so one
         ' bad drive does not stop the listing.
         On Error GoTo errhand
-        For Each file As System.IO.DriveInfo In drvlist
+        For Each drive As System.IO.DriveInfo In drvlist
             Dim driveForma As String = Nothing
-            Dim myFsys As System.IO.DriveInfo = My.Computer.FileSystem.GetDriveInfo(file.Name)
-            If file.IsReady = True Then
+            Dim myFsys As System.IO.DriveInfo = My.Computer.FileSystem.GetDriveInfo(drive.Name)
+            If drive.IsReady = True Then
                 driveForma = myFsys.DriveFormat
-                totalSpa = (CType((file.TotalSize / (1024 * 1024 * 1024)), String))
+                totalSpa = (CType((drive.TotalSize / (1024 * 1024 * 1024)), String))
                 ' Under 1 GB the size is shown in MB with one decimal, as in 524288000 bytes
                 ' giving "500.0 MB". Larger sizes are rounded down to whole GB, so 16.9 GB shows
                 ' as "16 GB".
                 If totalSpa < 1 Then
-                    totalSpa = Format(file.TotalSize / (1024 * 1024), "0.0") & " MB"
+                    totalSpa = Format(drive.TotalSize / (1024 * 1024), "0.0") & " MB"
                 Else
-                    totalSpa = Int(Math.Floor(file.TotalSize / (1024 * 1024 * 1024))) & " GB"
+                    totalSpa = Int(Math.Floor(drive.TotalSize / (1024 * 1024 * 1024))) & " GB"
                 End If
                 If dType = 1 Then
                     ' dType 1 lists only NTFS, FAT, FAT32 and exFAT drives, while dType 2 lists
                     ' every ready drive. Drives that are not ready are probed as WBFS whatever
                     ' dType is.
-                    If (file.DriveFormat.ToLower = "ntfs") Or (file.DriveFormat.ToLower = "fat") Or (file.DriveFormat.ToLower = "fat32") Or (file.DriveFormat.ToLower = "exfat") Then
-                        select_drive.lv1.Items.Add(New ListViewItem(New String() {file.Name, file.VolumeLabel, driveForma, totalSpa}))
+                    If (drive.DriveFormat.ToLower = "ntfs") Or (drive.DriveFormat.ToLower = "fat") Or (drive.DriveFormat.ToLower = "fat32") Or (drive.DriveFormat.ToLower = "exfat") Then
+                        select_drive.lv1.Items.Add(New ListViewItem(New String() {drive.Name, drive.VolumeLabel, driveForma, totalSpa}))
                     End If
                 ElseIf dType = 2 Then
-                    select_drive.lv1.Items.Add(New ListViewItem(New String() {file.Name, file.VolumeLabel, driveForma, totalSpa}))
+                    select_drive.lv1.Items.Add(New ListViewItem(New String() {drive.Name, drive.VolumeLabel, driveForma, totalSpa}))
                 End If
             Else
-                argFld = Common_Functions.Handle_Backslash(file.Name, 0) & " df"
+                argFld = Common_Functions.Handle_Backslash(drive.Name, 0) & " df"
                 Dim proc As New Process
                 proc.StartInfo.FileName = "wbfs_file.exe"
                 proc.StartInfo.Arguments = argFld
@@ -597,7 +588,7 @@ Module File_Operations
                     totalSpa = Mid(proc_out, strtpos, lnpos - strtpos)
                     totalSpa = Format(Val(totalSpa), "0.00") & " GB"
                     driveForma = "WBFS"
-                    select_drive.lv1.Items.Add(New ListViewItem(New String() {file.Name, "WBFS Disk", driveForma, totalSpa}))
+                    select_drive.lv1.Items.Add(New ListViewItem(New String() {drive.Name, "WBFS Disk", driveForma, totalSpa}))
                 End If
             End If
         Next

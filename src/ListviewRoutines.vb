@@ -11,7 +11,6 @@ Module ListviewRoutines
         Dim oldImages() As Image = Array.ConvertAll(boxes, Function(b) b.Image)
         Try
             Dim lvi As ListViewItem
-            Dim DownloadLocation As String
             ' Cursor.Position is in screen coordinates; lvNum is passed through untouched.
             lvi = GetItemFromPoint(lvNum, Cursor.Position)
             If lvi Is Nothing Then

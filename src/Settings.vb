@@ -13,8 +13,6 @@ Module Settings
 
     Private mySettings As ArrayList
     Private mySettingsFile As IniFile
-    Dim CurrentSection As String = Nothing
-    Dim FromSection As String = Nothing
 #End Region
     Public myset_recurse As Boolean = False
     Public myset_flat_location As String = Handle_Backslash(Application.StartupPath, 1) & "images\"

@@ -1,10 +1,6 @@
 Module Common_Functions
     Public Sub Check_For_Titles()
-        Dim TmpDir As String
-
-        TmpDir = Handle_Backslash(Application.StartupPath, 1)
-
-        If Not IO.File.Exists(TmpDir & "titles.txt") Then
+        If Not IO.File.Exists(Handle_Backslash(Application.StartupPath, 1) & "titles.txt") Then
             If Ask_For_Titles(1) = True Then
                 'Add titles.txt update to queue
                 Queue_Titles_For_Download()
@@ -22,22 +18,14 @@ Module Common_Functions
         Select Case fileExists
             Case 1
                 'Title file 'titles.txt' doesn't exist
-                Dim tmpVar As Integer
-
-                tmpVar = MsgBox(langconst63, MsgBoxStyle.YesNo, langConst37)
-
-                If tmpVar = MsgBoxResult.Yes Then
+                If MsgBox(langconst63, MsgBoxStyle.YesNo, langConst37) = MsgBoxResult.Yes Then
                     Ask_For_Titles = True
                 Else
                     Ask_For_Titles = False
                 End If
             Case 2
                 'Title file 'titles.txt' does exist
-                Dim tmpVar As Integer
-
-                tmpVar = MsgBox(langconst64, MsgBoxStyle.YesNo, langConst37)
-
-                If tmpVar = MsgBoxResult.Yes Then
+                If MsgBox(langconst64, MsgBoxStyle.YesNo, langConst37) = MsgBoxResult.Yes Then
                     Ask_For_Titles = True
                 Else
                     Ask_For_Titles = False
@@ -53,10 +41,7 @@ Module Common_Functions
     End Sub
 
     Public Sub Titles_Update()
-        Dim DlRegion As String
         Dim txtUrl As String
-
-        DlRegion = "EN"
 
         txtUrl = "http://wiitdb.com/titles.txt?LANG=" & myset_titles_language
 
@@ -558,7 +543,6 @@ SkipAllFull:
     Public Sub Process_Queue()
         If frmMain.lv2.Items.Count <> 0 Then
             Dim isoArgs As String, noSplitArgs As String, split2Args As String, split4Args As String
-            Dim copyResult As Integer, copyOverResult As Integer
             Dim moveSrc As String, moveArgs As String
             Dim moveResult As Integer, movePos As Integer
             Dim moveOverSrc As String, moveOverArgs As String
@@ -712,7 +696,7 @@ SkipAllFull:
                     frmMain.tspb1.Value = 0
                     frmMain.tspb1.Maximum = 100
                     frmMain.lv2.Items(0).SubItems(2).Text = "Processing"
-                    copyResult = Copy_Files(frmMain.lv2.Items(0).SubItems(4).Text, 0)
+                    Copy_Files(frmMain.lv2.Items(0).SubItems(4).Text, 0)
                     frmMain.curPercent = Nothing
                     frmMain.lv2.Items(0).Remove()
                     frmMain.tspb1.Value = 0
@@ -728,7 +712,7 @@ SkipAllFull:
                     frmMain.tspb1.Value = 0
                     frmMain.tspb1.Maximum = 100
                     frmMain.lv2.Items(0).SubItems(2).Text = "Processing"
-                    copyOverResult = Copy_Files(frmMain.lv2.Items(0).SubItems(4).Text, 1)
+                    Copy_Files(frmMain.lv2.Items(0).SubItems(4).Text, 1)
                     frmMain.curPercent = Nothing
                     frmMain.lv2.Items(0).Remove()
                     frmMain.tspb1.Value = 0
@@ -993,10 +977,8 @@ SkipAllFull:
     End Function
 
     Private Function GetFileSize(ByVal MyFilePath As String) As Long
-        Dim MySize As Long
         Dim MyFile As New IO.FileInfo(MyFilePath)
-        MySize = MyFile.Length
-        Return MySize
+        Return MyFile.Length
     End Function
 
     Public Sub Process_List_Action(ByVal actToTake As String, ByVal tmpVar As Array)
@@ -1099,7 +1081,7 @@ SkipAllFull:
     Public Sub Get_Custom_Language()
         Dim langFiles As List(Of String)
         Dim langInfo As IO.FileInfo
-        Dim langDir As String, langName As String
+        Dim langName As String
         Dim langMenuItem As ToolStripMenuItem
 
         If IO.Directory.Exists(Handle_Backslash(Application.StartupPath, 1) & "language") Then
@@ -1107,7 +1089,6 @@ SkipAllFull:
 
             For Each langFile As String In langFiles
                 langInfo = New IO.FileInfo(langFile)
-                langDir = langInfo.DirectoryName
                 langName = langInfo.Name
                 langName = Left(langName, Len(langName) - 4)
 
@@ -1211,13 +1192,11 @@ SkipAllFull:
     End Function
 
     Public Function txtSize(ByVal txt As String, ByVal g As Object)
-        Dim sizeText As String
         Dim textSize As SizeF
 
         Using measureFont As New Font("Microsoft Sans Serif", 8.25F)
             textSize = g.MeasureString(txt, measureFont)
         End Using
-        sizeText = "Height : " & textSize.Height.ToString() & ", Width: " & textSize.Width.ToString()
 
         Return textSize.Width.ToString()
     End Function

@@ -137,7 +137,7 @@ Partial Public Class frmMain
             Dim extDir As String = base_Dir & i.SubItems(0).Text & "_" & i.SubItems(1).Text.Replace(" ", "_")
             ' Only one trailing "_" is removed, so an empty title gives "ABCD01" rather than
             ' "ABCD01_".
-            If CStr(Strings.Right(extDir, 1)) = "_" Then extDir = extDir.Remove(extDir.Length - 1)
+            If Strings.Right(extDir, 1) = "_" Then extDir = extDir.Remove(extDir.Length - 1)
             If Not IO.Directory.Exists(extDir) Then
                 ' Added only when the folder is missing, and always ahead of this title's extract
                 ' entry in lv2.
@@ -193,7 +193,7 @@ Partial Public Class frmMain
 
         For Each i As ListViewItem In mylist.SelectedItems
             Dim extDir As String = base_Dir & i.SubItems(0).Text & "_" & i.SubItems(1).Text.Replace(" ", "_")
-            If CStr(Strings.Right(extDir, 1)) = "_" Then extDir = extDir.Remove(extDir.Length - 1)
+            If Strings.Right(extDir, 1) = "_" Then extDir = extDir.Remove(extDir.Length - 1)
             If Not IO.Directory.Exists(extDir) Then
                 lv2.Items.Add(New ListViewItem(New String() {i.SubItems(0).Text, i.SubItems(1).Text, "Queued", "Create Directory", extDir}))
             End If
@@ -243,7 +243,7 @@ Partial Public Class frmMain
         If fbdTmp.ShowDialog() = DialogResult.Cancel Then Exit Sub
         lvTmp.Items.Clear()
 
-        Dim matching_titles As Object
+        Dim matching_items As Object
         Dim MyFilter As String = ""
         ' The callers pass only ".wbfs" and ".iso". Any other gmType leaves the filter empty and
         ' skips both checks below.
@@ -271,8 +271,6 @@ Partial Public Class frmMain
 
         For Each sFile As String In sFiles
             Dim currentFile As New FileInfo(sFile)
-            Dim DirName As String = currentFile.DirectoryName
-            Dim FileName As String = currentFile.Name
 
             If gmType = ".wbfs" Then
                 If Check_Magic(sFile, Nothing, "wbfs") = False Then
@@ -303,14 +301,14 @@ Partial Public Class frmMain
         Progress.ProgressBar1.Value = 0
 
         If MyTabControl1.SelectedIndex = 0 Then
-            matching_titles = lv1
+            matching_items = lv1
         ElseIf MyTabControl1.SelectedIndex = 1 Then
-            matching_titles = lv6
+            matching_items = lv6
         End If
         Dim exists As Boolean
         ' A title is selected only when its ID, compared ignoring case, is absent from lvTmp. All
         ' others are deselected, so an empty folder selects every title.
-        For Each i As ListViewItem In matching_titles.Items 'Cycle through all items in list
+        For Each i As ListViewItem In matching_items.Items 'Cycle through all items in list
             i.Selected = False 'Deselect Item
             exists = False 'Reset Exists
             For x = 0 To lvTmp.Items.Count - 1 'Cycle through all source items
@@ -323,7 +321,7 @@ Partial Public Class frmMain
                 i.Selected = True
             End If
         Next
-        MsgBox(matching_titles.SelectedItems.Count.ToString & " " & language.langConst23, vbInformation, language.langConst39)
+        MsgBox(matching_items.SelectedItems.Count.ToString & " " & language.langConst23, vbInformation, language.langConst39)
     End Sub
 
     ''' <summary>
@@ -358,7 +356,6 @@ Partial Public Class frmMain
 
     Private Sub Select_All_WBFS()
         Dim myDrive As String = ""
-        Dim myList As String = ""
         lvTmp.Items.Clear()
         Populate_WBFS_Drives(0)
         select_drive.Text = language.langConst36
@@ -376,7 +373,7 @@ Partial Public Class frmMain
         Shell("cmd /c wbfs_file.exe " & myDrive & " ls>swfmout.dat", AppWinStyle.Hide, True)
         Dim TMDIDFILE As String = "swfmout.dat"
         Dim file_info As New IO.StreamReader(TMDIDFILE)
-        Dim s_p_l As String
+        Dim gameID As String
         Dim strLine As String
         Do While file_info.Peek <> -1
             strLine = file_info.ReadLine & vbNewLine
@@ -384,13 +381,13 @@ Partial Public Class frmMain
             ' the reading and deletes swfmout.dat, so any later lines of the listing are ignored.
             If Mid(strLine, 8, 1) <> ":" Then
                 file_info.Close()
-                If File.Exists("swfmout.dat") = True Then File.Delete("swfmout.dat")
+                If File.Exists(TMDIDFILE) = True Then File.Delete(TMDIDFILE)
                 Exit Do
             End If
             If strLine.Length > 5 Then
                 ' The first six characters of a kept line are taken as the ID.
-                s_p_l = Microsoft.VisualBasic.Left(strLine, 6)
-                lvTmp.Items.Add(New ListViewItem(New String() {s_p_l}))
+                gameID = Microsoft.VisualBasic.Left(strLine, 6)
+                lvTmp.Items.Add(New ListViewItem(New String() {gameID}))
             End If
         Loop
         file_info.Close()

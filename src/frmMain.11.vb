@@ -3,7 +3,7 @@ Partial Public Class frmMain
 
     Public list99 As List(Of String)
     Public tmptag2 As String
-    Public shit As String
+    Public process4Status As String
 
     Private Sub SelectAllisoTitlesNotInFolderXToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles SelectAllisoTitlesNotInFolderXToolStripMenuItem.Click
         Select_All_Folder(".iso")
@@ -15,7 +15,7 @@ Partial Public Class frmMain
         Select_All_WBFS()
     End Sub
     ''' <summary>
-    ''' Starts wbfs_file.exe without waiting. Output lines collect in list99 and shit becomes "done"
+    ''' Starts wbfs_file.exe without waiting. Output lines collect in list99 and process4Status becomes "done"
     ''' on exit, so callers must poll those fields. list99 must already exist, since Myupdate4 adds
     ''' to it.
     ''' </summary>
@@ -48,7 +48,7 @@ Partial Public Class frmMain
         If Me.InvokeRequired Then
             Me.Invoke(New MethodInvoker(AddressOf AccessControl4))
         End If
-        shit = "done"
+        process4Status = "done"
     End Sub
     Public Sub Myupdate4(ByVal sender As Object, ByVal e As System.Diagnostics.DataReceivedEventArgs)
         ' Comparing a string to Nothing in VB is also true for "", so both empty lines and the
@@ -172,7 +172,7 @@ Partial Public Class frmMain
             Dim gen As Xml.XmlNode = gameNode.SelectSingleNode("genre")
             If Not gen Is Nothing Then
                 ' ProperCase capitalises each word, e.g. "party game" becomes "Party Game".
-                Label7.Text = StrConv(gen.InnerXml.ToString, VbStrConv.ProperCase)
+                Label7.Text = StrConv(gen.InnerXml, VbStrConv.ProperCase)
             End If
             ipt = gameNode.SelectSingleNode("input")
             If Not ipt Is Nothing Then
@@ -218,10 +218,9 @@ Partial Public Class frmMain
             Dim tid As Integer = lv2.SelectedItems(0).Index
             Dim strid As String = lv2.SelectedItems(0).SubItems(0).Text
             Dim stridz As String = lv2.SelectedItems(0).SubItems(3).Text
-            Dim str4 As String = lv2.Items(tid).SubItems(2).Text
             ' Only a row still marked "Queued" is removed. Its id and job-type columns are
             ' compared again with the selection before removal.
-            If str4 = "Queued" AndAlso (lv2.Items(tid).SubItems(0).Text = strid And lv2.Items(tid).SubItems(3).Text = stridz) Then lv2.Items(tid).Remove()
+            If lv2.Items(tid).SubItems(2).Text = "Queued" AndAlso (lv2.Items(tid).SubItems(0).Text = strid And lv2.Items(tid).SubItems(3).Text = stridz) Then lv2.Items(tid).Remove()
             lv2.Refresh()
         End If
     End Sub
@@ -375,7 +374,6 @@ Partial Public Class frmMain
         Else
             printOptions.ColHdr1 = langConst27.PadRight(8) & langConst28.PadRight(44) & langConst31.PadRight(15) & langConst30.PadRight(13)
         End If
-        ' Specify whether the printout should be a Landscape or Portrait.
         ' Specify whether the printout should be Landscape or Portrait.
 
         printOptions.Portrait = CPrintReportString.PrintOrientation.Portrait
@@ -464,20 +462,20 @@ Partial Public Class frmMain
         If Not IO.File.Exists(Handle_Backslash(Application.StartupPath, 1) & "wbfs_file.exe") Then
             Get_Wbfs_App()
         End If
-        Dim CheckIsoInfo As New Process
-        CheckIsoInfo.StartInfo.FileName = "wbfs_file.exe"
-        CheckIsoInfo.StartInfo.Arguments = "-h"
-        CheckIsoInfo.StartInfo.UseShellExecute = False
-        CheckIsoInfo.StartInfo.CreateNoWindow = True
-        CheckIsoInfo.StartInfo.RedirectStandardOutput = True
-        CheckIsoInfo.EnableRaisingEvents = True
-        AddHandler CheckIsoInfo.OutputDataReceived, AddressOf tmpUpdate
-        CheckIsoInfo.Start()
-        CheckIsoInfo.BeginOutputReadLine()
+        Dim versionProcess As New Process
+        versionProcess.StartInfo.FileName = "wbfs_file.exe"
+        versionProcess.StartInfo.Arguments = "-h"
+        versionProcess.StartInfo.UseShellExecute = False
+        versionProcess.StartInfo.CreateNoWindow = True
+        versionProcess.StartInfo.RedirectStandardOutput = True
+        versionProcess.EnableRaisingEvents = True
+        AddHandler versionProcess.OutputDataReceived, AddressOf tmpUpdate
+        versionProcess.Start()
+        versionProcess.BeginOutputReadLine()
         ' The parameterless WaitForExit also waits for the asynchronous output reading to finish,
         ' so tmptag2 holds the final matching line when it is read below.
-        CheckIsoInfo.WaitForExit()
-        CheckIsoInfo.Dispose()
+        versionProcess.WaitForExit()
+        versionProcess.Dispose()
         If Len(tmptag2) > 10 Then
             ' Keeps characters 14 up to just before "by toolmaker". For example, if that phrase
             ' starts at character 20, the length is 20 - 14 = 6, giving characters 14 to 19. Text
@@ -508,11 +506,11 @@ Partial Public Class frmMain
         If select_drive.ShowDialog(Me) = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
         Dim wbfsDrive2 As String = Handle_Backslash(wbfsDrive, 0)
         If MsgBox(langConst41 & " " & wbfsDrive2 & " " & langConst42, MsgBoxStyle.YesNo, langConst43) = MsgBoxResult.Yes Then
-            Dim isofilename As String = wbfsDrive2 & " init " & "-f"
+            Dim wbfsArgs As String = wbfsDrive2 & " init " & "-f"
             If IO.File.Exists(Handle_Backslash(Application.StartupPath, 1) & "wbfs_file.exe") Then
                 Dim CreatePartitionProcess As New Process
                 CreatePartitionProcess.StartInfo.FileName = "wbfs_file.exe"
-                CreatePartitionProcess.StartInfo.Arguments = isofilename
+                CreatePartitionProcess.StartInfo.Arguments = wbfsArgs
                 CreatePartitionProcess.StartInfo.UseShellExecute = False
                 CreatePartitionProcess.StartInfo.CreateNoWindow = True
                 CreatePartitionProcess.StartInfo.RedirectStandardOutput = True
@@ -536,21 +534,21 @@ Partial Public Class frmMain
     ''' other output, including other errors, counts as True.
     ''' </summary>
     Private Function Get_WBFS_Info(dToFormat As String)
-        Dim isofilename As String = dToFormat & " " & "df"
+        Dim wbfsArgs As String = dToFormat & " " & "df"
         ' Cleared first because infoRec appends every output line to tmptag2.
         tmptag2 = Nothing
-        Dim CheckIsoInfo As New Process
-        CheckIsoInfo.StartInfo.FileName = "wbfs_file.exe"
-        CheckIsoInfo.StartInfo.Arguments = isofilename
-        CheckIsoInfo.StartInfo.UseShellExecute = False
-        CheckIsoInfo.StartInfo.CreateNoWindow = True
-        CheckIsoInfo.StartInfo.RedirectStandardOutput = True
-        CheckIsoInfo.EnableRaisingEvents = True
-        AddHandler CheckIsoInfo.OutputDataReceived, AddressOf infoRec
-        CheckIsoInfo.Start()
-        CheckIsoInfo.BeginOutputReadLine()
-        CheckIsoInfo.WaitForExit()
-        CheckIsoInfo.Dispose()
+        Dim infoProcess As New Process
+        infoProcess.StartInfo.FileName = "wbfs_file.exe"
+        infoProcess.StartInfo.Arguments = wbfsArgs
+        infoProcess.StartInfo.UseShellExecute = False
+        infoProcess.StartInfo.CreateNoWindow = True
+        infoProcess.StartInfo.RedirectStandardOutput = True
+        infoProcess.EnableRaisingEvents = True
+        AddHandler infoProcess.OutputDataReceived, AddressOf infoRec
+        infoProcess.Start()
+        infoProcess.BeginOutputReadLine()
+        infoProcess.WaitForExit()
+        infoProcess.Dispose()
         If InStr(LCase(tmptag2), "bad magic") > 0 Then
             Return False
         End If

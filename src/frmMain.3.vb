@@ -354,13 +354,11 @@ Partial Public Class frmMain
             lv11 = lv6
         End If
 
-        Dim diX_path As String = Nothing
         Dim lvSI As ListViewItem
 
         For Each lvSI In lv11.SelectedItems
             ' The folder path is queued as shown in column 6, without Handle_Backslash.
-            diX_path = lvSI.SubItems(6).Text
-            Me.lv2.Items.Add(New ListViewItem(New String() {lvSI.SubItems(0).Text, lvSI.SubItems(1).Text, "Queued", "Re-split to No Split", diX_path}))
+            Me.lv2.Items.Add(New ListViewItem(New String() {lvSI.SubItems(0).Text, lvSI.SubItems(1).Text, "Queued", "Re-split to No Split", lvSI.SubItems(6).Text}))
         Next
 
     End Sub

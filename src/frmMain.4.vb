@@ -16,12 +16,10 @@ Partial Public Class frmMain
         ElseIf MyTabControl1.SelectedIndex = 1 Then
             sourcenewlv = lv6
         End If
-        Dim tmpsize As String = Nothing
         For Each item As ListViewItem In sourcenewlv.SelectedItems
             ' Column 6 of the source row goes into the fifth queue field. Copy uses this same
             ' column as the source folder.
-            tmpsize = item.SubItems(6).Text
-            lv2.Items.Add(New ListViewItem(New String() {item.SubItems(0).Text, item.SubItems(1).Text, "Queued", "Re-split to 2gb", tmpsize}))
+            lv2.Items.Add(New ListViewItem(New String() {item.SubItems(0).Text, item.SubItems(1).Text, "Queued", "Re-split to 2gb", item.SubItems(6).Text}))
         Next
     End Sub
 
@@ -35,10 +33,8 @@ Partial Public Class frmMain
         ElseIf MyTabControl1.SelectedIndex = 1 Then
             sourcenewlv = lv6
         End If
-        Dim tmpsize As String = Nothing
         For Each item As ListViewItem In sourcenewlv.SelectedItems
-            tmpsize = item.SubItems(6).Text
-            lv2.Items.Add(New ListViewItem(New String() {item.SubItems(0).Text, item.SubItems(1).Text, "Queued", "Re-split to 4gb", tmpsize}))
+            lv2.Items.Add(New ListViewItem(New String() {item.SubItems(0).Text, item.SubItems(1).Text, "Queued", "Re-split to 4gb", item.SubItems(6).Text}))
         Next
     End Sub
 
@@ -61,10 +57,9 @@ Partial Public Class frmMain
             Dim itmname As String = Nothing
             ' Both paths go through Handle_Backslash with the same flag, so they are compared in
             ' the same form.
-            Dim srcinfo2 As String = Handle_Backslash(fbd3.SelectedPath, 1)
             ' A same-folder item is logged to lv4 with a timestamp and queues nothing. One message
             ' box at the end covers every such item.
-            If srcinfo = srcinfo2 Then
+            If srcinfo = Handle_Backslash(fbd3.SelectedPath, 1) Then
                 dupliflag = 1
                 lv4.Items.Add(New ListViewItem(New String() {item.SubItems(0).Text, item.SubItems(1).Text, "Copy Files", "Error - Source and destination directories are the same", Now}))
             Else
@@ -201,8 +196,7 @@ Partial Public Class frmMain
             ' Move takes the source folder from column 6 (the folder), as copy does.
             Dim srcinfo As String = Handle_Backslash(item.SubItems(6).Text, 1)
             Dim itmname As String = Nothing
-            Dim srcinfo2 As String = Handle_Backslash(fbd3.SelectedPath, 1)
-            If srcinfo = srcinfo2 Then
+            If srcinfo = Handle_Backslash(fbd3.SelectedPath, 1) Then
                 dupliflag = 1
                 lv4.Items.Add(New ListViewItem(New String() {item.SubItems(0).Text, item.SubItems(1).Text, "Move Files", "Error - Source and destination directories are the same", Now}))
             Else

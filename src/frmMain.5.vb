@@ -19,9 +19,7 @@ Partial Public Class frmMain
 
         For Each i As ListViewItem In activelv.SelectedItems
 
-            Dim iDrive As String = Handle_Backslash(i.SubItems(6).Text, 1)
-
-            folder = My.Computer.FileSystem.GetDirectoryInfo(iDrive)
+            folder = My.Computer.FileSystem.GetDirectoryInfo(Handle_Backslash(i.SubItems(6).Text, 1))
             ' The pattern matches every .iso in the game's folder whose name starts with its ID,
             ' so ID ABC matches both ABC.iso and ABC_Title.iso. Each match gets its own prompt and
             ' job.

@@ -77,35 +77,35 @@ Partial Public Class frmMain
         End If
         Dim wiipath As String = Nothing
         Dim wiiopt As String = Nothing
-        Dim srcSubstring As String
+        Dim strDestination As String
         wiipath = Handle_Backslash(fbd3.SelectedPath, 1)
         For Each i As ListViewItem In xlv.SelectedItems
             wiiopt = Get_Copy_Options() & " "
             wiiopt += ControlChars.Quote & Handle_Backslash(i.SubItems(6).Text, 0) & ControlChars.Quote
-            srcSubstring = Handle_Backslash(wiipath, 1) & i.SubItems(0).Text & "_" & i.SubItems(1).Text.Replace(" ", "_")
+            strDestination = Handle_Backslash(wiipath, 1) & i.SubItems(0).Text & "_" & i.SubItems(1).Text.Replace(" ", "_")
             ' Only one trailing underscore is removed. For example, "ABCD01_" with an empty title
             ' becomes "ABCD01". "ABCD01_Game_" with the title "Game " becomes "ABCD01_Game". A
             ' title ending in two spaces still leaves one underscore.
-            If (Microsoft.VisualBasic.Right(srcSubstring, 1) = "_") Then
-                srcSubstring = srcSubstring.Remove((srcSubstring.Length - 1))
+            If (Microsoft.VisualBasic.Right(strDestination, 1) = "_") Then
+                strDestination = strDestination.Remove((strDestination.Length - 1))
             End If
-            wiiopt += " extract_iso " + i.SubItems(0).Text + " " + ControlChars.Quote + srcSubstring + ".iso" + ControlChars.Quote
+            wiiopt += " extract_iso " + i.SubItems(0).Text + " " + ControlChars.Quote + strDestination + ".iso" + ControlChars.Quote
 
             ' The overwrite row below queues this same trimmed path after the ";".
-            If IO.File.Exists(srcSubstring & ".iso") = False Then
+            If IO.File.Exists(strDestination & ".iso") = False Then
                 lv2.Items.Add(New ListViewItem(New String() {i.SubItems(0).Text, i.SubItems(1).Text, "Queued", "Extract .iso File", wiiopt}))
             Else
                 If (mmsgbox.dlgResult = "notoall" Or mmsgbox.dlgResult = "yestoall") Then
                 Else
-                    mmsgbox.mbox(langConst00 + " " + srcSubstring.Substring(Handle_Backslash(wiipath, 1).Length) + ".iso " + langConst01, langConst02)
+                    mmsgbox.mbox(langConst00 + " " + strDestination.Substring(Handle_Backslash(wiipath, 1).Length) + ".iso " + langConst01, langConst02)
                     Application.DoEvents()
                 End If
                 If mmsgbox.dlgResult = "yestoall" Then
-                    lv2.Items.Add(New ListViewItem(New String() {i.SubItems(0).Text, i.SubItems(1).Text, "Queued", "Extract .iso File - Overwrite", wiiopt + ";" & srcSubstring & ".iso"}))
+                    lv2.Items.Add(New ListViewItem(New String() {i.SubItems(0).Text, i.SubItems(1).Text, "Queued", "Extract .iso File - Overwrite", wiiopt + ";" & strDestination & ".iso"}))
                 ElseIf mmsgbox.dlgResult = "notoall" Then
                     Continue For
                 ElseIf mmsgbox.dlgResult = "yes" Then
-                    lv2.Items.Add(New ListViewItem(New String() {i.SubItems(0).Text, i.SubItems(1).Text, "Queued", "Extract .iso File - Overwrite", wiiopt + ";" & srcSubstring & ".iso"}))
+                    lv2.Items.Add(New ListViewItem(New String() {i.SubItems(0).Text, i.SubItems(1).Text, "Queued", "Extract .iso File - Overwrite", wiiopt + ";" & strDestination & ".iso"}))
                     mmsgbox.dlgResult = Nothing
                 End If
             End If
@@ -185,7 +185,7 @@ Partial Public Class frmMain
         Dim wiipath As String = Nothing
         Dim wiiopt As String = Nothing
         Dim folderpath As String
-        Dim srcSubstring As String
+        Dim strDestination As String
         wiipath = Handle_Backslash(fbd3.SelectedPath, 1)
         For Each i As ListViewItem In xlv.SelectedItems
             folderpath = wiipath + i.SubItems(0).Text + "_" + i.SubItems(1).Text.Replace(" ", "_")
@@ -199,26 +199,26 @@ Partial Public Class frmMain
             wiiopt += ControlChars.Quote & Handle_Backslash(i.SubItems(6).Text, 0) & ControlChars.Quote
             ' This target is built from the already trimmed folder path plus a separately trimmed
             ' file stem.
-            srcSubstring = Handle_Backslash(folderpath, 1) & i.SubItems(0).Text & "_" & i.SubItems(1).Text.Replace(" ", "_")
-            If (Microsoft.VisualBasic.Right(srcSubstring, 1) = "_") Then
-                srcSubstring = srcSubstring.Remove((srcSubstring.Length - 1))
+            strDestination = Handle_Backslash(folderpath, 1) & i.SubItems(0).Text & "_" & i.SubItems(1).Text.Replace(" ", "_")
+            If (Microsoft.VisualBasic.Right(strDestination, 1) = "_") Then
+                strDestination = strDestination.Remove((strDestination.Length - 1))
             End If
-            wiiopt += " extract_iso " + i.SubItems(0).Text + " " + ControlChars.Quote + srcSubstring + ".iso" + ControlChars.Quote
+            wiiopt += " extract_iso " + i.SubItems(0).Text + " " + ControlChars.Quote + strDestination + ".iso" + ControlChars.Quote
 
-            If IO.File.Exists(srcSubstring & ".iso") = False Then
+            If IO.File.Exists(strDestination & ".iso") = False Then
                 lv2.Items.Add(New ListViewItem(New String() {i.SubItems(0).Text, i.SubItems(1).Text, "Queued", "Extract .iso File", wiiopt, "0", ""}))
             Else
                 If (mmsgbox.dlgResult = "notoall" Or mmsgbox.dlgResult = "yestoall") Then
                 Else
-                    mmsgbox.mbox(langConst00 + " " + srcSubstring.Substring(Handle_Backslash(folderpath, 1).Length) + ".iso " + langConst01, langConst02)
+                    mmsgbox.mbox(langConst00 + " " + strDestination.Substring(Handle_Backslash(folderpath, 1).Length) + ".iso " + langConst01, langConst02)
                     Application.DoEvents()
                 End If
                 If mmsgbox.dlgResult = "yestoall" Then
-                    lv2.Items.Add(New ListViewItem(New String() {i.SubItems(0).Text, i.SubItems(1).Text, "Queued", "Extract .iso File - Overwrite", wiiopt + ";" & srcSubstring & ".iso"}))
+                    lv2.Items.Add(New ListViewItem(New String() {i.SubItems(0).Text, i.SubItems(1).Text, "Queued", "Extract .iso File - Overwrite", wiiopt + ";" & strDestination & ".iso"}))
                 ElseIf mmsgbox.dlgResult = "notoall" Then
                     Continue For
                 ElseIf mmsgbox.dlgResult = "yes" Then
-                    lv2.Items.Add(New ListViewItem(New String() {i.SubItems(0).Text, i.SubItems(1).Text, "Queued", "Extract .iso File - Overwrite", wiiopt + ";" & srcSubstring & ".iso"}))
+                    lv2.Items.Add(New ListViewItem(New String() {i.SubItems(0).Text, i.SubItems(1).Text, "Queued", "Extract .iso File - Overwrite", wiiopt + ";" & strDestination & ".iso"}))
                     mmsgbox.dlgResult = Nothing
                 End If
             End If

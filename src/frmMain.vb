@@ -10,7 +10,7 @@ Partial Public Class frmMain
     Public wbfsDrive As String 'WBFS Drive
     Public curPercent As String 'wbfs_file Percent
     Public TimeToGo As String 'exit flag
-    Public procID As Boolean
+    Public abortRequested As Boolean
     Public List_A_Location As String 'Listview A Path
     Public List_B_Location As String 'Listview B Path
 
@@ -99,7 +99,7 @@ Partial Public Class frmMain
         End If
         ' If the selected item is the last one, the search wraps to the top.
         If startIndex > LV_Name.Items.Count - 1 Then startIndex = 0
-        For i As Object = startIndex To LV_Name.Items.Count - 1
+        For i As Integer = startIndex To LV_Name.Items.Count - 1
             Dim strChar As String = e.KeyCode.ToString.ToLower()
             If strChar = Microsoft.VisualBasic.Left(LV_Name.Items(i).SubItems(1).Text.ToLower, 1) Then
                 DeselectAllItems(LV_Name)
@@ -133,7 +133,7 @@ Partial Public Class frmMain
         ' Any result other than exactly "2.9" logs a replacement and deletes wbfs_file.exe from
         ' the startup folder.
         If WBFSVersion <> WBFS_CorrectVersion Then
-            lv4.Items.Add(New ListViewItem(New String() {"000000", "wbfs_file.exe ver" & WBFSVersion & " replaced with ver2.9", "Replace Invalid Version", "Success", Now}))
+            lv4.Items.Add(New ListViewItem(New String() {"000000", "wbfs_file.exe ver" & WBFSVersion & " replaced with ver" & WBFS_CorrectVersion, "Replace Invalid Version", "Success", Now}))
             System.IO.File.Delete(Handle_Backslash(System.Windows.Forms.Application.StartupPath, 1) & "wbfs_file.exe")
         End If
         Get_Settings()
@@ -433,15 +433,15 @@ Partial Public Class frmMain
             .Start()
             .BeginOutputReadLine()
         End With
-        ' DoEvents keeps the form responsive while waiting. procID set to True elsewhere ends the
+        ' DoEvents keeps the form responsive while waiting. abortRequested set to True elsewhere ends the
         ' wait early.
         Do
             System.Windows.Forms.Application.DoEvents()
-        Loop Until procID Or qProcess2.HasExited
-        ' procID is reset before writing so the next run does not abort at once. WriteLine sends
+        Loop Until abortRequested Or qProcess2.HasExited
+        ' abortRequested is reset before writing so the next run does not abort at once. WriteLine sends
         ' "ABORT", the extra CR and then the line terminator to the tool's input.
-        If procID = True Then
-            procID = False
+        If abortRequested = True Then
+            abortRequested = False
             Dim wsw As System.IO.StreamWriter = qProcess2.StandardInput
             wsw.AutoFlush = True
             wsw.WriteLine("ABORT" & vbCr)

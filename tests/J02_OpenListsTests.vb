@@ -154,7 +154,7 @@ Public Class J02_OpenListsTests
                        Add_WBFS_Partition_To_Listview(Main.lv1, 0, True)
                        Assert.Equal(0, Main.MyTabControl1.SelectedIndex)
                        Assert.Equal(New String() {"RPAP01", "RPBE01"}, Ids(Main.lv1))
-                       Assert.Equal(New String() {"RPAP01", "On Partition", "0.00 GB", "0.00 GB", "WBFS", "PAL", part, "", langconst58}, Row(Main.lv1, "RPAP01").Take(9))
+                       Assert.Equal(New String() {"RPAP01", "On Partition", "0.00 GB", "0.00 GB", "WBFS", "PAL", part, "", langConst58}, Row(Main.lv1, "RPAP01").Take(9))
                        Assert.Equal("Zz Titles Name", Row(Main.lv1, "RPBE01")(1))
                        Assert.Equal(part & "\", Main.List_A_Location)
                        Assert.Matches("^[0-9.]+GB$", Main.List_A_Size)

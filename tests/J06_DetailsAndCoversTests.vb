@@ -61,10 +61,10 @@ Public Class J06_DetailsAndCoversTests
                        Directory.CreateDirectory(Path.Combine(d, "3d"))
                        myset_flat_location = d & "\"
                        myset_3d_location = d & "\3d\"
-                       For Each c In {New With {.f = flat, .c = Color.Red}, New With {.f = d3, .c = Color.Lime}}
+                       For Each cover In {New With {.file = flat, .colour = Color.Red}, New With {.file = d3, .colour = Color.Lime}}
                            Using b As New Bitmap(20, 30)
-                               Graphics.FromImage(b).Clear(c.c)
-                               b.Save(c.f, Imaging.ImageFormat.Png)
+                               Graphics.FromImage(b).Clear(cover.colour)
+                               b.Save(cover.file, Imaging.ImageFormat.Png)
                            End Using
                        Next
                        Main.lv1.Items.Clear()

@@ -13,14 +13,14 @@ Public Class J16_QueueTests
     <Fact>
     Public Sub Running_job_shows_progress_and_eta_and_cancel_all_keeps_it()
         Ui.Run(Sub()
-                   TbData.ShowMain()
-                   Dim src As String = TbData.NewDir(), out As String = TbData.NewDir()
+                   QueueJobSteps.ShowMain()
+                   Dim src As String = QueueJobSteps.NewDir(), out As String = QueueJobSteps.NewDir()
                    For Each id As String In {"TBAE01", "TBBE01", "TBCE01"}
-                       TbData.MakeIso(src, id, "Game " & id)
+                       QueueJobSteps.MakeIso(src, id, "Game " & id)
                    Next
-                   TbData.Load(".iso", Main.lv1, 0, src)
-                   TbData.Pick(Main.lv1)
-                   TbData.Click(Main.NoSplitToolStripMenuItem, out)
+                   QueueJobSteps.Load(".iso", Main.lv1, 0, src)
+                   QueueJobSteps.Pick(Main.lv1)
+                   QueueJobSteps.Click(Main.NoSplitToolStripMenuItem, out)
                    Assert.Equal(3, Main.lv2.Items.Count)
                    Dim shown As New List(Of String)
                    Dim menu As Boolean
@@ -35,28 +35,28 @@ Public Class J16_QueueTests
                                            End Sub
                    Main.ToolStripStatusLabel10.Text = Nothing
                    AddHandler Main.ToolStripStatusLabel10.TextChanged, h
-                   Assert.True(TbData.RunQueue())
+                   Assert.True(QueueJobSteps.RunQueue())
                    RemoveHandler Main.ToolStripStatusLabel10.TextChanged, h
                    Assert.True(menu)
-                   Assert.Equal("TBAE01.wbfs|TBAE01_Game TBAE01.txt", TbData.Files(out))
+                   Assert.Equal("TBAE01.wbfs|TBAE01_Game TBAE01.txt", QueueJobSteps.Files(out))
                    ' the ETA from the tool's progress lines, with the bar moved
                    Assert.Contains(shown, Function(s) s.StartsWith("ETA: ") And CInt(s.Split(" "c)(2)) > 0)
                    Assert.True(WaitFor(Function() Main.ToolStripStatusLabel10.Text = "", 5))
-                   TbData.CleanUp()
+                   QueueJobSteps.CleanUp()
                End Sub)
     End Sub
 
     <Fact>
     Public Sub Cancel_menu_is_not_offered_on_row_zero_and_keeps_a_running_row()
         Ui.Run(Sub()
-                   TbData.ShowMain()
-                   Dim src As String = TbData.NewDir()
+                   QueueJobSteps.ShowMain()
+                   Dim src As String = QueueJobSteps.NewDir()
                    For Each id As String In {"TBAE01", "TBBE01", "TBCE01", "TBDE01"}
-                       TbData.MakeWbfs(src, id, "Game " & id)
+                       QueueJobSteps.MakeWbfs(src, id, "Game " & id)
                    Next
-                   TbData.Load(".wbfs", Main.lv1, 0, src)
-                   TbData.Pick(Main.lv1)
-                   TbData.Click(Main.NoSplitToolStripMenuItem4, Nothing)
+                   QueueJobSteps.Load(".wbfs", Main.lv1, 0, src)
+                   QueueJobSteps.Pick(Main.lv1)
+                   QueueJobSteps.Click(Main.NoSplitToolStripMenuItem4, Nothing)
                    Dim queue As Func(Of String) = Function() String.Join("|", Main.lv2.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
                    Assert.Equal("TBAE01|TBBE01|TBCE01|TBDE01", queue())
 
@@ -73,14 +73,14 @@ Public Class J16_QueueTests
                    Assert.Equal("TBAE01|TBBE01|TBDE01", queue())
                    Main.lv2.Items.Clear()
                    Main.Timer1.Start()
-                   TbData.CleanUp()
+                   QueueJobSteps.CleanUp()
                End Sub)
     End Sub
 
     <Fact>
     Public Sub Copy_options_follow_the_copy_and_force_wbfs_menus()
         Ui.Run(Sub()
-                   TbData.ShowMain()
+                   QueueJobSteps.ShowMain()
                    Dim opt As Integer = Settings.myset_copy_option, force As Boolean = Settings.myset_force_wbfs
                    Dim seen As New List(Of String)
                    For Each m As ToolStripMenuItem In {Main.CopyGamePartitionOnlyToolStripMenuItem, Main.CopyAllPartitionsToolStripMenuItem, Main.Copy11ToolStripMenuItem}

@@ -20,9 +20,9 @@ Public Class J17_CoversTests
     Private Shared Sub AllFlat(ByVal dir As String)
         Serve("cover", "US", "RXXE01")
         File.WriteAllText(dir & "/flat/RZZE01.png", "mine")
-        TcUi.Game(Main.lv1, "RXXE01", "Game One")
-        TcUi.Game(Main.lv1, "RNNE01", "Game None")
-        TcUi.Game(Main.lv1, "RZZE01", "Game Here")
+        DialogSteps.Game(Main.lv1, "RXXE01", "Game One")
+        DialogSteps.Game(Main.lv1, "RNNE01", "Game None")
+        DialogSteps.Game(Main.lv1, "RZZE01", "Game Here")
         Main.DownloadAllMissingFlatCoversToolStripMenuItem.PerformClick()
         Assert.True(WaitFor(Function() Main.lv2.Items.Count = 0, 60), "queue done")
         Assert.Equal("cover RXXE01", File.ReadAllText(dir & "/flat/RXXE01.png"))
@@ -45,8 +45,8 @@ Public Class J17_CoversTests
         For Each kind As String In {"cover", "cover3D", "disccustom", "coverfull", "coverfullHQ"}
             Serve(kind, "EN", "RYYP01")
         Next
-        TcUi.Game(Main.lv1, "RXXE01", "Game One")
-        TcUi.Game(Main.lv1, "RYYP01", "Game Two")
+        DialogSteps.Game(Main.lv1, "RXXE01", "Game One")
+        DialogSteps.Game(Main.lv1, "RYYP01", "Game Two")
         Main.lv1.Items(1).Selected = True
         Main.DownloadNormalCustomToolStripMenuItem1.PerformClick()
         Main.DownloadHighQualityToolStripMenuItem.PerformClick()
@@ -66,17 +66,17 @@ Public Class J17_CoversTests
     Private Shared Sub Report(ByVal dir As String)
         File.WriteAllText(dir & "/flat/RXXE01.png", "x")
         File.WriteAllText(dir & "/disc/RYYP01.png", "x")
-        TcUi.Game(Main.lv1, "RXXE01", "Game One")
-        TcUi.Game(Main.lv1, "RYYP01", "Game Two")
-        TcUi.Game(Main.lv1, "RXXE01", "Game One")
+        DialogSteps.Game(Main.lv1, "RXXE01", "Game One")
+        DialogSteps.Game(Main.lv1, "RYYP01", "Game Two")
+        DialogSteps.Game(Main.lv1, "RXXE01", "Game One")
         Main.ShowMissingCoversReportToolStripMenuItem.PerformClick()
         Assert.Equal(4, Main.MyTabControl1.SelectedIndex)
-        Assert.Equal({"RXXE01|Game One||XXXX|XXXX|XXXX", "RYYP01|Game Two|XXXX|XXXX||XXXX"}, Main.lv5.Items.Cast(Of ListViewItem).Select(AddressOf TcUi.Row))
-        Assert.StartsWith("000000|Missing Covers|Generate Report|Success|", TcUi.Row(Main.lv4.Items(Main.lv4.Items.Count - 1)))
+        Assert.Equal({"RXXE01|Game One||XXXX|XXXX|XXXX", "RYYP01|Game Two|XXXX|XXXX||XXXX"}, Main.lv5.Items.Cast(Of ListViewItem).Select(AddressOf DialogSteps.Row))
+        Assert.StartsWith("000000|Missing Covers|Generate Report|Success|", DialogSteps.Row(Main.lv4.Items(Main.lv4.Items.Count - 1)))
         Main.MyTabControl1.SelectedIndex = 0
         Assert.Equal(4, Main.MyTabControl1.TabCount)
         Main.lv1.Items(1).Selected = True
-        TcUi.OnModal(TcUi.FileAs(dir & "/report.csv"), TcUi.Press("OK"))
+        DialogSteps.OnModal(DialogSteps.FileAs(dir & "/report.csv"), DialogSteps.Press("OK"))
         Main.SelectedMissingCoversToCsvToolStripMenuItem.PerformClick()
         Assert.Equal({"ID,Title,Flat,3D,Disc,Full", """RYYP01"",""Game Two"",""XXXX"",""XXXX"","""",""XXXX"""}, File.ReadAllLines(dir & "/report.csv"))
     End Sub
@@ -90,9 +90,9 @@ Public Class J17_CoversTests
 
     ''' <summary>Runs body with the four cover folders in a temp folder, then puts the settings back.</summary>
     Private Shared Sub WithCoverFolders(ByVal body As Action(Of String))
-        TcUi.Shown()
+        DialogSteps.Shown()
         Dim saved() As Object = {myset_flat_location, myset_3d_location, myset_disc_location, myset_full_location, myset_disc_download, myset_full_download}
-        Dim dir As String = TcUi.Temp()
+        Dim dir As String = DialogSteps.Temp()
         For Each k As String In {"flat", "3d", "disc", "full"}
             Directory.CreateDirectory(Path.Combine(dir, k))
         Next

@@ -15,14 +15,14 @@ Public Class J19_ExportPrintTests
     End Sub
 
     Private Shared Sub Export()
-        Dim dir As String = TcUi.Temp()
-        TcUi.Shown()
-        TcUi.Game(Main.lv1, "RXXE01", "Game One")
-        TcUi.Game(Main.lv1, "RYYP01", "Game Two")
+        Dim dir As String = DialogSteps.Temp()
+        DialogSteps.Shown()
+        DialogSteps.Game(Main.lv1, "RXXE01", "Game One")
+        DialogSteps.Game(Main.lv1, "RYYP01", "Game Two")
         Main.lv1.Items(1).Selected = True
         Main.lv4.Items.Clear()
         Main.lv4.Items.Add(New ListViewItem(New String() {"RXXE01", "Game One", "Download Flat Cover", "Success", "now"}))
-        TcUi.OnModal(TcUi.FileAs(dir & "/all.csv"), TcUi.Press("OK"), TcUi.FileAs(dir & "/sel.csv"), TcUi.Press("OK"), TcUi.FileAs(dir & "/log.csv"), TcUi.Press("OK"))
+        DialogSteps.OnModal(DialogSteps.FileAs(dir & "/all.csv"), DialogSteps.Press("OK"), DialogSteps.FileAs(dir & "/sel.csv"), DialogSteps.Press("OK"), DialogSteps.FileAs(dir & "/log.csv"), DialogSteps.Press("OK"))
         Main.AllToCsvToolStripMenuItem.PerformClick()
         Main.SelectedToCsvToolStripMenuItem.PerformClick()
         Main.LogFileToCSVToolStripMenuItem.PerformClick()
@@ -33,16 +33,16 @@ Public Class J19_ExportPrintTests
         Assert.Equal({3, 2}, {all.Length, sel.Length})
         Assert.StartsWith("""RYYP01"",""Game Two""", sel(1))
         Assert.Equal({"ID,Title,Action,Status,Time", """RXXE01"",""Game One"",""Download Flat Cover"",""Success"",""now"""}, File.ReadAllLines(dir & "/log.csv"))
-        Assert.Contains(TcUi.Texts, Function(t) t.Contains("Exported Items to " & dir & "/log.csv"))
+        Assert.Contains(DialogSteps.Texts, Function(t) t.Contains("Exported Items to " & dir & "/log.csv"))
         Assert.Equal(0, Main.lv4.Items.Count)
     End Sub
 
     Private Shared Sub Print()
-        Dim got As New List(Of String), n0 As Integer = TcUi.Texts.Count
-        TcUi.Shown()
-        TcUi.Game(Main.lv1, "RXXE01", "Game One")
-        TcUi.Game(Main.lv1, "RYYP01", "Game Two")
-        TcUi.OnModal(Preview(got), TcUi.Press("OK"), Preview(got))
+        Dim got As New List(Of String), n0 As Integer = DialogSteps.Texts.Count
+        DialogSteps.Shown()
+        DialogSteps.Game(Main.lv1, "RXXE01", "Game One")
+        DialogSteps.Game(Main.lv1, "RYYP01", "Game Two")
+        DialogSteps.OnModal(Preview(got), DialogSteps.Press("OK"), Preview(got))
         Main.PrintCurrentListToolStripMenuItem.PerformClick()
         Main.PrintSelectedItemsToolStripMenuItem.PerformClick()
         Main.lv1.Items(1).Selected = True
@@ -52,7 +52,7 @@ Public Class J19_ExportPrintTests
         Dim one As String = "RXXE01".PadRight(8) & "Game One".PadRight(44) & "0.90".PadRight(15) & "NTSC/U".PadRight(13)
         Dim two As String = "RYYP01".PadRight(8) & "Game Two".PadRight(44) & "0.90".PadRight(15) & "PAL".PadRight(13)
         Assert.Equal(language.langConst33 & "|" & hdr & "|False|1|" & one & ";" & two, got(0))
-        Assert.Contains(language.langConst26, TcUi.Texts(n0 + 1))
+        Assert.Contains(language.langConst26, DialogSteps.Texts(n0 + 1))
         Assert.EndsWith("|True|1|" & two, got(1))
     End Sub
 
@@ -77,7 +77,7 @@ End Class
 ''' Helpers of the tests J17–J28: the main window, list rows, a temp folder, and steps that answer the
 ''' modal dialogs, each step on the next dialog that comes up on top.
 ''' </summary>
-Module TcUi
+Module DialogSteps
     Private steps As New Queue(Of Action(Of Form))
     Private prev, waiting As Form, since As Date
     Private WithEvents ticker As Timer

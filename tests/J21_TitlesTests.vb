@@ -22,20 +22,20 @@ Public Class J21_TitlesTests
         File.WriteAllText(Path.Combine(root, "titles_FR.txt"), "TITLES = wiitdb" & vbLf & "RXXE01 = Jeu Un" & vbLf)
         Main.FrenchToolStripMenuItem1.PerformClick()
         Assert.True(Main.FrenchToolStripMenuItem1.Checked And Not Main.EnglishToolStripMenuItem1.Checked)
-        TcUi.OnModal(TcUi.Press("Yes"))
+        DialogSteps.OnModal(DialogSteps.Press("Yes"))
         Main.DownloadUpdatedTitlestxtToolStripMenuItem.PerformClick()
         Assert.True(WaitFor(Function() Main.lv2.Items.Count = 0, 30), "queue done")
         Main.EnglishToolStripMenuItem1.PerformClick()
         Assert.Equal("RXXE01 = Jeu Un", File.ReadAllLines(Path.Combine(AppDir, "titles.txt"))(1))
         Assert.Equal("RXXE01=Jeu Un", Titles())
-        Assert.StartsWith("000000|Titles.txt|Update|Complete|", TcUi.Row(Main.lv4.Items(Main.lv4.Items.Count - 1)))
+        Assert.StartsWith("000000|Titles.txt|Update|Complete|", DialogSteps.Row(Main.lv4.Items(Main.lv4.Items.Count - 1)))
     End Sub
 
     Private Shared Sub CustomTitles()
         File.Delete(Path.Combine(AppDir, "titles.txt"))
         File.WriteAllText(Path.Combine(AppDir, "custom_titles.txt"), "TITLES = custom" & vbCrLf & "no separator" & vbCrLf & "RAAE01 = Old Title" & vbCrLf)
         Dim listed As String = Nothing
-        TcUi.OnModal(Sub(f)
+        DialogSteps.OnModal(Sub(f)
                          Dim ct As Wii_Game_Manager.Custom_Titles = f
                          listed = String.Join(";", ct.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & "=" & i.SubItems(1).Text.Trim()))
                          For Each t() As String In {({"rbbe01", "New Game"}), ({"RAAE01", "Changed"}), ({"RCCE01", "Gone"})}
@@ -49,7 +49,7 @@ Public Class J21_TitlesTests
                      End Sub)
         ' started from another folder (as by a shortcut), the dialog still lists the program's file
         Dim cwd As String = Environment.CurrentDirectory
-        Environment.CurrentDirectory = TcUi.Temp()
+        Environment.CurrentDirectory = DialogSteps.Temp()
         Try
             Main.EdToolStripMenuItem.PerformClick()
         Finally
@@ -62,10 +62,10 @@ Public Class J21_TitlesTests
     End Sub
 
     Private Shared Sub Wiitdb()
-        Dim dir As String = TcUi.Temp(), zip As String = Path.Combine(Environment.GetEnvironmentVariable("WIITDB_ROOT"), "wiitdb.zip")
+        Dim dir As String = DialogSteps.Temp(), zip As String = Path.Combine(Environment.GetEnvironmentVariable("WIITDB_ROOT"), "wiitdb.zip")
         File.WriteAllText(Path.Combine(dir, "wiitdb.xml"), "<datafile><game><id>RXXE01</id></game></datafile>")
         File.Delete(zip)
-        Type.GetType("System.IO.Compression.ZipFile, System.IO.Compression.FileSystem, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b77a5c561934e089").GetMethod("CreateFromDirectory", {GetType(String), GetType(String)}).Invoke(Nothing, {dir, zip})
+        IO.Compression.ZipFile.CreateFromDirectory(dir, zip)
         File.Delete(Path.Combine(AppDir, "wiitdb.xml"))
         Main.DownloadUpdatedWiitdbxmlToolStripMenuItem.PerformClick()
         Assert.True(WaitFor(Function() Main.lv2.Items.Count = 0, 30), "queue done")
@@ -75,7 +75,7 @@ Public Class J21_TitlesTests
 
     ''' <summary>Runs body, then puts back the program-folder files it may change.</summary>
     Private Shared Sub Keeping(ByVal files() As String, ByVal body As Action)
-        TcUi.Shown()
+        DialogSteps.Shown()
         Dim saved As New Dictionary(Of String, Byte())
         For Each f As String In files.Where(Function(x) File.Exists(Path.Combine(AppDir, x)))
             saved(f) = File.ReadAllBytes(Path.Combine(AppDir, f))

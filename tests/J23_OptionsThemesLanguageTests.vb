@@ -33,7 +33,7 @@ Public Class J23_OptionsThemesLanguageTests
 
     Private Shared Sub Options()
         Dim force As Boolean = myset_force_wbfs, recurse As Boolean = myset_recurse, size As Boolean = myset_savesize
-        Dim open As String = TcUi.Temp(), covers As String = TcUi.Temp()
+        Dim open As String = DialogSteps.Temp(), covers As String = DialogSteps.Temp()
         ' Each item's check mark follows its own click.
         For Each item As ToolStripMenuItem In {Main.CopyAllPartitionsToolStripMenuItem, Main.DownloadCustomToolStripMenuItem, Main.DownloadHighQualityToolStripMenuItem, Main.ShowDiscCoverToolStripMenuItem}
             item.PerformClick()
@@ -45,14 +45,14 @@ Public Class J23_OptionsThemesLanguageTests
             Assert.NotEqual(was, item.Checked)
         Next
         ' Set_Flat_Covers_Location clears the dialog's path before it shows it: the folder is chosen while it shows.
-        TcUi.OnModal(Sub(f)
+        DialogSteps.OnModal(Sub(f)
                          Main.fbdTmp.SelectedPath = open
-                         TcUi.Press("OK")(f)
+                         DialogSteps.Press("OK")(f)
                      End Sub,
                      Sub(f)
                          Main.fbd2.SelectedPath = covers
-                         TcUi.Press("OK")(f)
-                     End Sub, TcUi.Press("Yes"))
+                         DialogSteps.Press("OK")(f)
+                     End Sub, DialogSteps.Press("Yes"))
         Main.SetDefaultOpenPathToolStripMenuItem.PerformClick()
         Main.FlatCoversToolStripMenuItem.PerformClick()
         Dim lines() As String = File.ReadAllLines(Ini)
@@ -75,9 +75,9 @@ Public Class J23_OptionsThemesLanguageTests
         Dim ver As String = File.ReadAllLines(Ini)(1)
         File.WriteAllText(Ini, File.ReadAllText(Ini).Replace(ver, "ver=0.9.0.0"))
         myset_copy_option = 0
-        TcUi.OnModal(TcUi.Press("OK"))
+        DialogSteps.OnModal(DialogSteps.Press("OK"))
         Get_Settings()
-        Assert.Contains("Settings File is version 0.9.0.0" & vbCrLf & "It will be converted to version " & ver.Substring(4), TcUi.Texts.Last())
+        Assert.Contains("Settings File is version 0.9.0.0" & vbCrLf & "It will be converted to version " & ver.Substring(4), DialogSteps.Texts.Last())
         Assert.Equal(ver, File.ReadAllLines(Ini)(1))
         Assert.Equal(2, myset_copy_option)
     End Sub
@@ -85,7 +85,7 @@ Public Class J23_OptionsThemesLanguageTests
     Private Shared Sub Themes()
         Dim dir As String = Theme("TcBlue", "sslocation=missing.png", "lvbackground=ff102030", "mnubackground=Red", "frmimage=TcBlue_bg.png")
         Try
-            TcUi.Restart()
+            DialogSteps.Restart()
             Dim item As ToolStripMenuItem = Main.ThemeToolStripMenuItem.DropDownItems.OfType(Of ToolStripMenuItem).Single(Function(i) i.Text = "TcBlue")
             item.PerformClick()
             Assert.Equal({&HFF102030, Color.Red.ToArgb()}, {Main.lv1.BackColor.ToArgb(), Main.MenuStrip1.BackColor.ToArgb()})
@@ -102,12 +102,12 @@ Public Class J23_OptionsThemesLanguageTests
         Dim imp As String = Theme("TcImp", "sslocation=missing.png", "lvbackground=ff405060", "frmimage=tcimp_bg.png"), saved As String = Path.Combine(AppDir, "themes", "TcSaved")
         Dim imported As Integer, icon As Boolean, ct As CustomThemeCreator = Nothing
         Try
-            TcUi.Shown()
-            TcUi.OnModal(Sub(f)
+            DialogSteps.Shown()
+            DialogSteps.OnModal(Sub(f)
                              ct = f
                              ct.ImportExistingThemeToolStripMenuItem.PerformClick()
                          End Sub,
-                         TcUi.FileAs(Path.Combine(imp, "themeinfo.txt")),
+                         DialogSteps.FileAs(Path.Combine(imp, "themeinfo.txt")),
                          Sub(f)
                              imported = ct.MyListView1.BackColor.ToArgb()
                              icon = ct.ThemeIconToolStripMenuItem1.Image IsNot Nothing
@@ -119,7 +119,7 @@ Public Class J23_OptionsThemesLanguageTests
                              c.btnOK.PerformClick()
                          End Sub,
                          Sub(f) ct.SaveCurrentAsThemeToolStripMenuItem.PerformClick(),
-                         TcUi.Enter("TcSaved"),
+                         DialogSteps.Enter("TcSaved"),
                          Sub(f) f.Close())
             Main.ThemeCreatorToolStripMenuItem.PerformClick()
             Assert.Equal(&HFF405060, imported)
@@ -141,10 +141,10 @@ Public Class J23_OptionsThemesLanguageTests
 
     Private Shared Sub Languages()
         Dim lang As String = Path.Combine(AppDir, "language", "Tcl.ini")
-        TcUi.Shown()
+        DialogSteps.Shown()
         File.WriteAllLines(lang, {"[Language]", "langConst02=Gestionnaire", "langCoverConst00=Couvertures"})
         Try
-            TcUi.Restart()
+            DialogSteps.Restart()
             Main.ProgramLanguageToolStripMenuItem.DropDownItems.OfType(Of ToolStripMenuItem).Single(Function(i) i.Text = "Tcl").PerformClick()
             Assert.Equal("Gestionnaire", language.langConst02)
             Assert.StartsWith("Couvertures - ", Main.FlatCoversToolStripMenuItem.Text)
@@ -170,7 +170,7 @@ Public Class J23_OptionsThemesLanguageTests
 
     ''' <summary>Runs body, then puts settings.ini and the settings back as they were.</summary>
     Private Shared Sub KeepingSettings(ByVal body As Action)
-        TcUi.Shown()
+        DialogSteps.Shown()
         Dim before As String = File.ReadAllText(Ini)
         Try
             body()

@@ -18,41 +18,41 @@ Public Class J27_FormatAboutTests
     End Sub
 
     Private Shared Sub Wbfs()
-        Dim drive As String = TcUi.Temp()
-        TcUi.Shown()
-        Dim n0 As Integer = TcUi.Texts.Count
-        TcUi.OnModal(Pick(drive & "\"), TcUi.Press("Yes"), TcUi.Press("OK"))
+        Dim drive As String = DialogSteps.Temp()
+        DialogSteps.Shown()
+        Dim n0 As Integer = DialogSteps.Texts.Count
+        DialogSteps.OnModal(Pick(drive & "\"), DialogSteps.Press("Yes"), DialogSteps.Press("OK"))
         Main.WBFSToolStripMenuItem.PerformClick()
         Assert.True(File.Exists(Path.Combine(drive, "wbfs_partition")))
         Directory.Delete(drive, True)
-        Assert.Contains(language.langConst41 & " " & drive & " " & language.langConst42, TcUi.Texts(n0 + 1))
-        Assert.Contains(language.langConst41 & " " & drive & " " & language.langConst44, TcUi.Texts(n0 + 2))
+        Assert.Contains(language.langConst41 & " " & drive & " " & language.langConst42, DialogSteps.Texts(n0 + 1))
+        Assert.Contains(language.langConst41 & " " & drive & " " & language.langConst44, DialogSteps.Texts(n0 + 2))
     End Sub
 
     Private Shared Sub Fat32()
-        Dim drive As String = TcUi.Temp()
+        Dim drive As String = DialogSteps.Temp()
         File.WriteAllText(Path.Combine(drive, "old.txt"), "x")
-        TcUi.Shown()
-        TcUi.OnModal(Pick(drive & "\"), TcUi.Press("OK"))
+        DialogSteps.Shown()
+        DialogSteps.OnModal(Pick(drive & "\"), DialogSteps.Press("OK"))
         Main.Fat32ToolStripMenuItem.PerformClick()
         Assert.Empty(Directory.GetFileSystemEntries(drive))
-        Assert.Contains(language.langConst41 & " " & drive & " " & language.langConst49, TcUi.Texts.Last())
+        Assert.Contains(language.langConst41 & " " & drive & " " & language.langConst49, DialogSteps.Texts.Last())
     End Sub
 
     Private Shared Sub About()
         Dim shown As String = Nothing
-        TcUi.Shown()
-        TcUi.OnModal(Sub(f)
+        DialogSteps.Shown()
+        DialogSteps.OnModal(Sub(f)
                          Dim a As AboutBox1 = f
                          shown = a.Text & "|" & a.LabelVersion.Text
                          a.OKButton.PerformClick()
-                     End Sub, TcUi.Press("OK"))
+                     End Sub, DialogSteps.Press("OK"))
         Main.HelpToolStripMenuItem.PerformClick()
         Main.DonateToolStripMenuItem.PerformClick()
         ' My.Application.Info reads the entry assembly: in use the program, here the test runner.
         Dim info As Microsoft.VisualBasic.ApplicationServices.AssemblyInfo = Wii_Game_Manager.My.MyProject.Application.Info
         Assert.Equal("About " & If(info.Title <> "", info.Title, info.AssemblyName) & "|Version " & info.Version.ToString(), shown)
-        Assert.StartsWith("How To Donate: If you would like to donate", TcUi.Texts.Last())
+        Assert.StartsWith("How To Donate: If you would like to donate", DialogSteps.Texts.Last())
     End Sub
 
     ''' <summary>Picks this drive in the drive picker (Linux drives are not listed: a folder stands in).</summary>
