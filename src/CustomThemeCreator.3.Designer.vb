@@ -1,4 +1,0 @@
-Partial Class CustomThemeCreator
-    Inherits System.Windows.Forms.Form
-
-End Class
