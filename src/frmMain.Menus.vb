@@ -15,9 +15,9 @@ Partial Public Class frmMain
         Select_All_WBFS()
     End Sub
     ''' <summary>
-    ''' Starts wbfs_file.exe without waiting. Output lines collect in list99 and process4Status becomes "done"
-    ''' on exit, so callers must poll those fields. list99 must already exist, since Myupdate4 adds
-    ''' to it.
+    ''' Starts wbfs_file.exe without waiting. Output lines collect in list99 and process4Status
+    ''' becomes "done" on exit, so callers must poll those fields. list99 must already exist, since
+    ''' Myupdate4 adds to it.
     ''' </summary>
     Sub Run_Process4(ByVal Args As String)
         Get_Wbfs_App()

@@ -433,13 +433,13 @@ Partial Public Class frmMain
             .Start()
             .BeginOutputReadLine()
         End With
-        ' DoEvents keeps the form responsive while waiting. abortRequested set to True elsewhere ends the
-        ' wait early.
+        ' DoEvents keeps the form responsive while waiting. abortRequested set to True elsewhere
+        ' ends the wait early.
         Do
             System.Windows.Forms.Application.DoEvents()
         Loop Until abortRequested Or qProcess2.HasExited
-        ' abortRequested is reset before writing so the next run does not abort at once. WriteLine sends
-        ' "ABORT", the extra CR and then the line terminator to the tool's input.
+        ' abortRequested is reset before writing so the next run does not abort at once. WriteLine
+        ' sends "ABORT", the extra CR and then the line terminator to the tool's input.
         If abortRequested = True Then
             abortRequested = False
             Dim wsw As System.IO.StreamWriter = qProcess2.StandardInput

@@ -2,8 +2,8 @@ Imports Wii_Game_Manager
 
 ''' <summary>
 ''' J13, J14: games added to, extracted from, deleted from and moved between WBFS partitions (stand-in
-''' partition folders, chosen in select_drive through QueueJobSteps.ChooseDrive), and how the tool's ls and
-''' iso_info output reaches the lists and the status bar.
+''' partition folders, chosen in select_drive through QueueJobSteps.ChooseDrive), and how the tool's
+''' ls and iso_info output reaches the lists and the status bar.
 ''' </summary>
 Public Class J13_PartitionJobsTests
 
